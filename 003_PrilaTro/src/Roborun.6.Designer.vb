@@ -1,0 +1,52 @@
+Partial Class Roborun
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents chkWorkOffline As System.Windows.Forms.CheckBox
+    Friend WithEvents ddlPowerBoard As System.Windows.Forms.ComboBox
+    Friend WithEvents Label6 As System.Windows.Forms.Label
+    Friend WithEvents R2CommandBox As System.Windows.Forms.GroupBox
+    Friend WithEvents chkR2S1Mute As System.Windows.Forms.CheckBox
+    Friend WithEvents btnR2S2Plus As System.Windows.Forms.Button
+    Friend WithEvents btnR2S1Plus As System.Windows.Forms.Button
+    Friend WithEvents btnR2S2PlusPlus As System.Windows.Forms.Button
+    Friend WithEvents btnR2S1PlusPlus As System.Windows.Forms.Button
+    Friend WithEvents txtR2S2Value As System.Windows.Forms.TextBox
+    Friend WithEvents txtR2S1Value As System.Windows.Forms.TextBox
+    Friend WithEvents btnR2S2MinusMinus As System.Windows.Forms.Button
+    Friend WithEvents btnR2S1MinusMinus As System.Windows.Forms.Button
+    Friend WithEvents btnR2S2Stop As System.Windows.Forms.Button
+    Friend WithEvents btnR2S1Stop As System.Windows.Forms.Button
+    Friend WithEvents btnR2S2Minus As System.Windows.Forms.Button
+    Friend WithEvents btnR2S1Minus As System.Windows.Forms.Button
+    Friend WithEvents trkR2S2 As System.Windows.Forms.TrackBar
+    Friend WithEvents trkR2S1 As System.Windows.Forms.TrackBar
+    Friend WithEvents GroupBox2 As System.Windows.Forms.GroupBox
+    Friend WithEvents btnConfigJoystick As System.Windows.Forms.Button
+    Friend WithEvents chkEnableJoystick As System.Windows.Forms.CheckBox
+    Friend WithEvents btnUpdateFirmware As System.Windows.Forms.Button
+    Friend WithEvents btnUpdatePowerLogic As System.Windows.Forms.Button
+    Friend WithEvents btnUpdateControllerLogic As System.Windows.Forms.Button
+    Friend WithEvents timerCheckController As System.Windows.Forms.Timer
+    Friend WithEvents workerSaveToController As System.ComponentModel.BackgroundWorker
+    Friend WithEvents timerCheckDataStream As System.Windows.Forms.Timer
+    Friend WithEvents timerMotorCommand As System.Windows.Forms.Timer
+    Friend WithEvents pnlR2ChartContainer As System.Windows.Forms.Panel
+    Friend WithEvents pnlR2FeederContainer As System.Windows.Forms.Panel
+    Friend WithEvents chartDevice As AxSTRIPLib.AxStrip
+    Private WithEvents chartFeeder As Global.PrilaTro.ChartHelpers.ChartFeeder
+    Private WithEvents lstAnalogInputs As Global.PrilaTro.TreeDesigner.UserControls.TextBoxList
+    Private WithEvents lstPulseInputs As Global.PrilaTro.TreeDesigner.UserControls.TextBoxList
+    Friend WithEvents lstDigitalOutputs As LedIndicatorList
+    Friend WithEvents timerDInOut As System.Windows.Forms.Timer
+    Friend WithEvents ilStop As System.Windows.Forms.ImageList
+    Friend WithEvents btnEmergencyStop As System.Windows.Forms.Button
+    Friend WithEvents btnRestoreFactoryDefaults As System.Windows.Forms.Button
+    Friend WithEvents TxData10 As System.Windows.Forms.TextBox
+    Friend WithEvents TxData9 As System.Windows.Forms.TextBox
+    Friend WithEvents SendButton10 As System.Windows.Forms.Button
+    Friend WithEvents SendButton9 As System.Windows.Forms.Button
+    Friend WithEvents stripStatus As System.Windows.Forms.StatusStrip
+    Friend WithEvents lblPortsList As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblPortStatus As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents lblDeviceStatus As System.Windows.Forms.ToolStripStatusLabel
+End Class

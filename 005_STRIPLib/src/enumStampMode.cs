@@ -1,0 +1,8 @@
+namespace STRIPLib
+{
+    public enum enumStampMode
+    {
+        ControlContext = 0,
+        TrackContext = 1,
+    }
+}

@@ -1,0 +1,8 @@
+namespace STRIPLib
+{
+    public enum enumStripOrientation
+    {
+        StripHorizontal = 0,
+        StripVertical = 1,
+    }
+}
