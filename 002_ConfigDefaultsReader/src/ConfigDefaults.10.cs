@@ -22,26 +22,8 @@ namespace ConfigDefaultsReader
     /// Static holder of the factory defaults; it keeps no state, so every call to the builder
     /// yields new lists that callers may edit freely.
     /// </summary>
-    public static class ConfigDefaults
+    public static partial class ConfigDefaults
     {
-        /// <summary>
-        /// sets the default wheelbase for the GVG
-        /// </summary>
-        private const int DFRPWHEELBASE = 60; // for gvg (old was next) 60 mm pg 12 of docs 0x3c.
-
-        /// <summary>
-        /// sets the default gear for the GVG
-        /// </summary>
-        private const int DFRPGEAR = 200; // copied other near
-        /// <summary>
-        /// sets the default wheel for the GVG
-        /// </summary>
-        private const int DFRPWHEEL = 20; // copied other near
-        /// <summary>
-        /// sets the default undervolt time 
-        /// </summary>
-        private const int DFUNDERVOLTLIMIT = 100; // A/D counts were 1024
-
         /// <summary>
         /// Builds a new dictionary on each call, with one entry per parameter code, and each value
         /// list holds one element per channel or field. Assigning through the indexer means a code

@@ -7,20 +7,8 @@ namespace ConfigDefaultsReader
 	/// Holds the default values for each configuration command code of the xdc2xxx controller
 	/// family.
 	/// </summary>
-	public static class ConfigDefaults
+	public static partial class ConfigDefaults
 	{
-		/// <summary>
-		/// Shared defaults that several dictionary entries read, so a change here moves every entry
-		/// that uses them.
-		/// </summary>
-		static int DFRPWHEELBASE			= 60;
-		static int DFRPGEAR					=200;
-		static int DFRPWHEEL				= 20;
-		/// <summary>
-		/// Used well beyond UVL: MXPF, MXPR, ICAP, EPPR and CSRT also take this value, so raising
-		/// it changes all of them.
-		/// </summary>
-		static int DFUNDERVOLTLIMIT			=100;
 		/// <summary>
 		/// Builds a fresh dictionary on every call, so a caller may edit the lists it gets back
 		/// without changing what the next caller receives.

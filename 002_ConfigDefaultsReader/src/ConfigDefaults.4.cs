@@ -4,32 +4,8 @@ using System.Linq;
 
 namespace ConfigDefaultsReader
 {
-    public static class ConfigDefaults
+    public static partial class ConfigDefaults
     {
-        /// <summary>
-        /// Only RPWB reads this constant.
-        /// </summary>
-        private const Int32 DFRPWHEELBASE = 60;                        //mm 
-        /// <summary>
-        /// RPGR and both axes of VPH share this constant, so any change applies to all three values
-        /// together.
-        /// </summary>
-        private const Int32 DFRPGEAR = 200;
-        /// <summary>
-        /// Besides RPWD, this constant also fills the last entry of IPA. Changing the wheel default
-        /// therefore also changes the default address that IPA produces.
-        /// </summary>
-        private const Int32 DFRPWHEEL = 20;                            //mm
-
-        /// <summary>
-        /// This value is reused well beyond UVL. MXPF, MXPR, ICAP, EPPR, CSRT, SSF and MPW also
-        /// take it, so changing it here changes the defaults of all eight keys at once. Give a key
-        /// its own literal before changing this.
-        /// </summary>
-        private const Int32 DFUNDERVOLTLIMIT = 100;                 //0.1 voltsu
-        private const Int32 DFFOCPROPGAIN_NEW_PID_FOC = 3000;
-        private const Int32 DFFOCINTGAIN_NEW_PID_FOC = 300000;
-
         //make a map of the default values
         public static Dictionary<string, List<Int32>> Getconfig_defaults_gim2xxx()
         {

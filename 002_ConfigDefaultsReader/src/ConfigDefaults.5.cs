@@ -5,24 +5,8 @@ namespace ConfigDefaultsReader
     /// <summary>
     /// Static holder for the default setting table. It keeps no state between calls.
     /// </summary>
-    public static class ConfigDefaults
+    public static partial class ConfigDefaults
     {
-        /// <summary>
-        /// Used only for RPWB.
-        /// </summary>
-        private const int DFRPWHEELBASE = 60;
-        /// <summary>
-        /// Shared by VPH and RPGR. Changing it changes both defaults together.
-        /// </summary>
-        private const int DFRPGEAR = 200;
-        private const int DFRPWHEEL = 20;
-        /// <summary>
-        /// Despite its name, this value is the default for many unrelated keys: UVL, MXPF, MXPR,
-        /// ICAP, EPPR, CSRT, SSF and MPW. Editing it changes all eight at once. Give a key its own
-        /// literal before changing it separately.
-        /// </summary>
-        private const int DFUNDERVOLTLIMIT = 100;
-
         /// <summary>
         /// Builds a fresh dictionary and fresh lists on every call. A caller can edit the result
         /// without affecting later calls or other callers. Each list holds one value per channel or

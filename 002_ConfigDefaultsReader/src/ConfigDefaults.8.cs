@@ -4,10 +4,6 @@ using System.Collections.Generic;
 using System.Xml.Serialization;
 using System.Drawing.Imaging;
 
-using LidorSystems.IntegralUI;
-using LidorSystems.IntegralUI.Containers;
-using LidorSystems.IntegralUI.Menus;
-
 namespace ConfigDefaultsReader
 {
     public static partial class ConfigDefaults
