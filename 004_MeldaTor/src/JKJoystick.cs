@@ -90,6 +90,31 @@ namespace MeldaTor
 
 		[DispId(1610809371), MethodImpl(MethodImplOptions.InternalCall)][return: MarshalAs(UnmanagedType.Struct)]
 		public virtual extern object TestStick([In, Out] ref short ID);
+
+		public virtual extern event __JKJoystick_CoolieChangedEventHandler CoolieChanged;
+
+		public virtual extern event __JKJoystick_PosChangeEventHandler PosChange;
+
+		public virtual extern event __JKJoystick_ButtonReleasedEventHandler ButtonReleased;
+
+		public virtual extern event __JKJoystick_ButtonPressedEventHandler ButtonPressed;
+	}
+
+	[ComImport, Guid("DD8772A3-B496-11D2-8502-EF41B5E6386B"), CoClass(typeof(JKJoystickClass))]
+	public interface JKJoystick : _JKJoystick, __JKJoystick_Event
+	{
+	}
+
+	[ComEventInterface(typeof(__JKJoystick), typeof(__JKJoystick_EventProvider)), ComVisible(false), TypeLibType(TypeLibTypeFlags.FHidden)]
+	public interface __JKJoystick_Event
+	{
+		event __JKJoystick_CoolieChangedEventHandler CoolieChanged;
+
+		event __JKJoystick_PosChangeEventHandler PosChange;
+
+		event __JKJoystick_ButtonReleasedEventHandler ButtonReleased;
+
+		event __JKJoystick_ButtonPressedEventHandler ButtonPressed;
 	}
 
 	[ComImport, Guid("DD8772A3-B496-11D2-8502-EF41B5E6386B"), TypeLibType(TypeLibTypeFlags.FDispatchable | TypeLibTypeFlags.FNonExtensible | TypeLibTypeFlags.FDual | TypeLibTypeFlags.FHidden)]

@@ -9,7 +9,7 @@ namespace MeldaTor
 	/// Every subscription gets its own sink helper and Advise cookie, while all of them share one
 	/// connection point that exists only while at least one subscription does.
 	/// </summary>
-	internal sealed class __VeltaTec_EventProvider : __VeltaTec_Event, IDisposable
+	internal sealed class __JKJoystick_EventProvider : __JKJoystick_Event, IDisposable
 	{
 		private IConnectionPointContainer m_ConnectionPointContainer;
 
@@ -47,7 +47,7 @@ namespace MeldaTor
 			m_aEventSinkHelpers = new ArrayList();
 		}
 
-		public event __VeltaTec_CoolieChangedEventHandler CoolieChanged
+		public event __JKJoystick_CoolieChangedEventHandler CoolieChanged
 		{
 			add
 			{
@@ -62,7 +62,7 @@ namespace MeldaTor
 					{
 						Init();
 					}
-					__VeltaTec_SinkHelper helper = new __VeltaTec_SinkHelper();
+					__JKJoystick_SinkHelper helper = new __JKJoystick_SinkHelper();
 					int pdwCookie = 0;
 					// Advise runs before the helper is stored, so if it throws nothing is added to
 					// the list.
@@ -91,7 +91,7 @@ namespace MeldaTor
 						int count = m_aEventSinkHelpers.Count;
 						for (int i = 0; i < count; i++)
 						{
-							__VeltaTec_SinkHelper helper = (__VeltaTec_SinkHelper)m_aEventSinkHelpers[i];
+							__JKJoystick_SinkHelper helper = (__JKJoystick_SinkHelper)m_aEventSinkHelpers[i];
 							// Helpers registered for other events hold null here and are skipped;
 							// a delegate never added matches nothing.
 							if (helper.m_CoolieChangedDelegate == null || !((Delegate)helper.m_CoolieChangedDelegate).Equals(value))
@@ -129,7 +129,7 @@ namespace MeldaTor
 		/// <summary>
 		/// Same add and remove pattern as CoolieChanged, keyed on the position delegate.
 		/// </summary>
-		public event __VeltaTec_PosChangeEventHandler PosChange
+		public event __JKJoystick_PosChangeEventHandler PosChange
 		{
 			add
 			{
@@ -141,7 +141,7 @@ namespace MeldaTor
 					{
 						Init();
 					}
-					__VeltaTec_SinkHelper helper = new __VeltaTec_SinkHelper();
+					__JKJoystick_SinkHelper helper = new __JKJoystick_SinkHelper();
 					int pdwCookie = 0;
 					m_ConnectionPoint.Advise(helper, out pdwCookie);
 					helper.m_dwCookie = pdwCookie;
@@ -167,7 +167,7 @@ namespace MeldaTor
 						int count = m_aEventSinkHelpers.Count;
 						for (int i = 0; i < count; i++)
 						{
-							__VeltaTec_SinkHelper helper = (__VeltaTec_SinkHelper)m_aEventSinkHelpers[i];
+							__JKJoystick_SinkHelper helper = (__JKJoystick_SinkHelper)m_aEventSinkHelpers[i];
 							if (helper.m_PosChangeDelegate == null || !((Delegate)helper.m_PosChangeDelegate).Equals(value))
 							{
 								continue;
@@ -194,7 +194,7 @@ namespace MeldaTor
 			}
 		}
 
-		public event __VeltaTec_ButtonReleasedEventHandler ButtonReleased
+		public event __JKJoystick_ButtonReleasedEventHandler ButtonReleased
 		{
 			add
 			{
@@ -206,7 +206,7 @@ namespace MeldaTor
 					{
 						Init();
 					}
-					__VeltaTec_SinkHelper helper = new __VeltaTec_SinkHelper();
+					__JKJoystick_SinkHelper helper = new __JKJoystick_SinkHelper();
 					int pdwCookie = 0;
 					m_ConnectionPoint.Advise(helper, out pdwCookie);
 					helper.m_dwCookie = pdwCookie;
@@ -232,7 +232,7 @@ namespace MeldaTor
 						int count = m_aEventSinkHelpers.Count;
 						for (int i = 0; i < count; i++)
 						{
-							__VeltaTec_SinkHelper helper = (__VeltaTec_SinkHelper)m_aEventSinkHelpers[i];
+							__JKJoystick_SinkHelper helper = (__JKJoystick_SinkHelper)m_aEventSinkHelpers[i];
 							if (helper.m_ButtonReleasedDelegate == null || !((Delegate)helper.m_ButtonReleasedDelegate).Equals(value))
 							{
 								continue;
@@ -259,7 +259,7 @@ namespace MeldaTor
 			}
 		}
 
-		public event __VeltaTec_ButtonPressedEventHandler ButtonPressed
+		public event __JKJoystick_ButtonPressedEventHandler ButtonPressed
 		{
 			add
 			{
@@ -271,7 +271,7 @@ namespace MeldaTor
 					{
 						Init();
 					}
-					__VeltaTec_SinkHelper helper = new __VeltaTec_SinkHelper();
+					__JKJoystick_SinkHelper helper = new __JKJoystick_SinkHelper();
 					int pdwCookie = 0;
 					m_ConnectionPoint.Advise(helper, out pdwCookie);
 					helper.m_dwCookie = pdwCookie;
@@ -297,7 +297,7 @@ namespace MeldaTor
 						int count = m_aEventSinkHelpers.Count;
 						for (int i = 0; i < count; i++)
 						{
-							__VeltaTec_SinkHelper helper = (__VeltaTec_SinkHelper)m_aEventSinkHelpers[i];
+							__JKJoystick_SinkHelper helper = (__JKJoystick_SinkHelper)m_aEventSinkHelpers[i];
 							if (helper.m_ButtonPressedDelegate == null || !((Delegate)helper.m_ButtonPressedDelegate).Equals(value))
 							{
 								continue;
@@ -328,7 +328,7 @@ namespace MeldaTor
 		/// The argument must implement IConnectionPointContainer, or the cast throws; no connection
 		/// is made until the first subscription.
 		/// </summary>
-		public __VeltaTec_EventProvider(object pointContainer)
+		public __JKJoystick_EventProvider(object pointContainer)
 		{
 			m_ConnectionPointContainer = (IConnectionPointContainer)pointContainer;
 		}
