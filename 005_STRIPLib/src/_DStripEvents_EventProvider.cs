@@ -651,7 +651,7 @@ namespace STRIPLib
        {
          // Dispose runs the finalization cleanup directly. It then suppresses the finalizer so the
          // GC does not run that cleanup a second time.
-         Finalize ();
+         Cleanup ();
            GC.SuppressFinalize (this);
        }
 
