@@ -19,5 +19,10 @@ namespace PrilaTro.TreeHelpers.Controls
         /// </summary>
         /// <param name="rangeEditorType">Type of the range editor.</param>
         String[] GetLiveInput(RangeEditorType rangeEditorType);
+
+        /// <summary>
+        /// Gets the folder of the tree files.
+        /// </summary>
+        String TreesPath { get; }
     }
 }

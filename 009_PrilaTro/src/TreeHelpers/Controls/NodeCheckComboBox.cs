@@ -150,7 +150,7 @@ namespace PrilaTro.TreeHelpers.Controls
 			{
 				_configuration = value;
 
-				NodeCheckComboBoxConfig config = value as NodeCheckComboBoxConfig;
+				NodeComboBoxConfig config = value as NodeComboBoxConfig;
 
 				configItems.Clear();
 
