@@ -18,6 +18,7 @@ namespace LidorSystems.IntegralUI.Lists
     {
         private static readonly Regex TagPattern = new Regex(@"<(/?)(\w+)([^>]*)>");
         private static readonly Regex ColorPattern = new Regex(@"color\s*=\s*['""]?([#\w]+)");
+        private static readonly StringFormat Format = new StringFormat(StringFormat.GenericTypographic) { FormatFlags = StringFormatFlags.MeasureTrailingSpaces | StringFormatFlags.NoWrap };
 
         internal readonly System.Windows.Forms.TreeView inner = new System.Windows.Forms.TreeView();
 
@@ -180,11 +181,16 @@ namespace LidorSystems.IntegralUI.Lists
                 start = Math.Min(tag.Index + tag.Length, node.Content.Length);
                 if (text.Length > 0)
                 {
-                    using (Font font = new Font(e.Node.NodeFont ?? inner.Font, underline ? FontStyle.Underline : FontStyle.Regular))
+                    Font font = e.Node.NodeFont ?? inner.Font;
+                    int top = e.Bounds.Y + (e.Bounds.Height - font.Height) / 2;
+                    int width = (int)Math.Ceiling(e.Graphics.MeasureString(text, font, PointF.Empty, Format).Width);
+                    using (Pen pen = new Pen(colors.Peek()))
                     {
-                        TextRenderer.DrawText(e.Graphics, text, font, new Point(x, e.Bounds.Y + (e.Bounds.Height - font.Height) / 2), colors.Peek(), TextFormatFlags.NoPrefix | TextFormatFlags.NoPadding);
-                        x += TextRenderer.MeasureText(e.Graphics, text, font, Size.Empty, TextFormatFlags.NoPrefix | TextFormatFlags.NoPadding).Width;
+                        e.Graphics.DrawString(text, font, pen.Brush, x, top, Format);
+                        if (underline)
+                            e.Graphics.DrawLine(pen, x, top + font.Height - 1, x + width, top + font.Height - 1);
                     }
+                    x += width;
                 }
 
                 bool closing = tag.Groups[1].Value == "/";

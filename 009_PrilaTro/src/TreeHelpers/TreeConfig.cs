@@ -83,26 +83,28 @@ namespace PrilaTro.TreeHelpers
 		{
 			PinoutForm form = new PinoutForm();
 			form.Text = PinoutForm.FormTitle;
-			form.AutoSize = true;
-			FlowLayoutPanel panel = new FlowLayoutPanel() { AutoSize = true };
+			FlowLayoutPanel panel = new FlowLayoutPanel() { Dock = DockStyle.Fill, AutoScroll = true };
 
 			foreach (PinoutConfig pinout in new PinoutConfig[] { PinoutForm.Pinout1, PinoutForm.Pinout2, PinoutForm.Pinout3, PinoutForm.Pinout4, PinoutForm.Pinout5 })
 			{
 				if (!pinout.IsPinoutSet)
 					continue;
 
-				GroupBox box = new GroupBox() { Text = pinout.Title, AutoSize = true };
+				GroupBox box = new GroupBox() { Text = pinout.Title };
 				PictureBox picture = new PictureBox() { Image = pinout.Image, SizeMode = PictureBoxSizeMode.AutoSize, Location = new Point(6, 19) };
 				box.Controls.Add(picture);
 
 				int top = 19;
+				int right = picture.Right;
 				foreach (string line in pinout.Details)
 				{
 					Label lbl = new Label() { Text = line, AutoSize = true, Location = new Point(picture.Right + 6, top) };
 					box.Controls.Add(lbl);
 					form.AddLabel(line.Trim(), lbl);
-					top += 16;
+					top += lbl.Height;
+					right = Math.Max(right, lbl.Right);
 				}
+				box.Size = new Size(right + 6, Math.Max(picture.Bottom, top) + 6);
 				panel.Controls.Add(box);
 			}
 
