@@ -31,7 +31,7 @@ namespace LidorSystems.IntegralUI.Lists
             inner.ItemHeight = 24;
             inner.DrawNode += Inner_DrawNode;
             inner.BeforeSelect += Inner_BeforeSelect;
-            inner.AfterSelect += (s, e) => Raise(AfterSelect, e.Node);
+            inner.AfterSelect += Inner_AfterSelect;
             inner.AfterExpand += (s, e) => Raise(AfterExpand, e.Node);
             inner.AfterCollapse += (s, e) => Raise(AfterCollapse, e.Node);
             ContentPanel.Controls.Add(inner);
@@ -122,13 +122,15 @@ namespace LidorSystems.IntegralUI.Lists
         {
         }
 
+        private void Inner_AfterSelect(object sender, TreeViewEventArgs e)
+        {
+            SelectedNodes.Clear();
+            SelectedNodes.Add((TreeNode)e.Node.Tag);
+            Raise(AfterSelect, e.Node);
+        }
+
         private void Raise(ObjectEventHandler handler, System.Windows.Forms.TreeNode node)
         {
-            if (handler == AfterSelect)
-            {
-                SelectedNodes.Clear();
-                SelectedNodes.Add((TreeNode)node.Tag);
-            }
             HideHiddenControls(Nodes);
             if (handler != null)
                 handler(this, new ObjectEventArgs(node.Tag));
