@@ -1,6 +1,7 @@
 using System;
 using System.ComponentModel;
 using System.IO.Ports;
+using System.Threading;
 
 namespace RenriRel.DeviceEmulator
 {
@@ -122,8 +123,8 @@ namespace RenriRel.DeviceEmulator
             NewPort.StopBits = DeviceHelper.StopBits;
             NewPort.Handshake = DeviceHelper.Handshake;
 
-            // Open throws if the port is missing or already in use. Nothing here catches that, so
-            // the exception reaches the caller of Connect.
+            // Open throws if the port is missing or already in use; Connect turns that into
+            // ConnectionFailed.
             NewPort.Open();
             NewPort.ReadTimeout = 500;
             NewPort.WriteTimeout = 500;
@@ -147,8 +148,16 @@ namespace RenriRel.DeviceEmulator
 
             PortName = portName;
 
-            CurrentPort = this.OpenPort(PortName);
-            CurrentPort.DataReceived += new SerialDataReceivedEventHandler(CurrentPort_DataReceived);
+            try
+            {
+                CurrentPort = this.OpenPort(PortName);
+            }
+            catch (Exception ex)
+            {
+                if (ConnectionFailed != null)
+                    ConnectionFailed(this, new ConnectionEventArgs(this.PortName, ex));
+                return;
+            }
 
             if (Connected != null)
             {
@@ -156,13 +165,37 @@ namespace RenriRel.DeviceEmulator
             }
 
             command = "";
+            SerialPort port = CurrentPort;
+            new Thread(() => ReadPort(port)) { IsBackground = true }.Start();
+        }
+
+        /// <summary>
+        /// Mono never raises SerialPort.DataReceived, so on every runtime this loop hands waiting
+        /// bytes to the handler until the port is closed.
+        /// </summary>
+        void ReadPort(SerialPort port)
+        {
+            try
+            {
+                while (port.IsOpen)
+                {
+                    if (port.BytesToRead > 0)
+                        CurrentPort_DataReceived(port, null);
+                    else
+                        Thread.Sleep(10);
+                }
+            }
+            catch (Exception) when (!port.IsOpen)
+            {
+                // A read cut short by Disconnect ends the loop quietly.
+            }
         }
 
         void CurrentPort_DataReceived(object sender, SerialDataReceivedEventArgs e)
         {
             // ReadExisting returns only what is buffered now, so a command can arrive split across
-            // several events. This handler runs on a thread-pool thread, not the UI thread, and so
-            // do all events raised from it.
+            // several calls. This handler runs on the reader thread, not the UI thread, and so do
+            // all events raised from it.
             string Data = this.CurrentPort.ReadExisting();
 
             // The discovery request is stripped before the text is passed on, so it never reaches
