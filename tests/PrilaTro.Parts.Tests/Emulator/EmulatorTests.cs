@@ -146,4 +146,21 @@ namespace PrilaTro.Parts.Tests.Emulator
             Assert.Equal("", emulator.Exchange("", r => false, 500));
         }
     }
+
+    public class RoborunEmulatorTests
+    {
+        [Fact]
+        public void FailedOpenRaisesConnectionFailed()
+        {
+            var emulator = new RoborunEmulator();
+            ConnectionEventArgs failed = null;
+            emulator.ConnectionFailed += (s, e) => failed = e;
+
+            emulator.Connect("/dev/ttyS79");
+
+            Assert.Equal("/dev/ttyS79", failed.PortName);
+            Assert.NotNull(failed.Error);
+            Assert.False(emulator.IsConnected);
+        }
+    }
 }
