@@ -5,7 +5,6 @@ using System.Windows.Forms;
 
 namespace PrilaTro.TreeDesigner
 {
-    public delegate void BackgroundTaskHandler(BackgroundTask task, DoWorkEventArgs e);
 
     /// <summary>
     /// Values are distinct powers of two so they combine with |; None (0) selects no elements.
