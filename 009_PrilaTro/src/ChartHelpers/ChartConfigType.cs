@@ -5,7 +5,8 @@ namespace PrilaTro.ChartHelpers
     /// </summary>
     public enum ChartConfigType
     {
-        Chart,
-        DiagnosticTabChart
+        Controller,
+        Plot,
+        Run
     }
 }
