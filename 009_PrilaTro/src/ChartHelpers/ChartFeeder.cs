@@ -7,6 +7,7 @@ using System.Linq;
 using System.Text;
 using System.Windows.Forms;
 using AxSTRIPLib;
+using Drawing3D;
 using PrilaTro.TreeHelpers;
 
 namespace PrilaTro.ChartHelpers
@@ -28,6 +29,7 @@ namespace PrilaTro.ChartHelpers
 		private readonly ComboBox[] combos = new ComboBox[ChannelCount];
 		private readonly string[] keys = new string[ChannelCount];
 		private readonly Button btnConfig = new Button { Text = "Default", Visible = false, Enabled = false };
+		private readonly Cube3D cube = new Cube3D { Visible = false };
 		private readonly Stopwatch clock = Stopwatch.StartNew();
 		private readonly List<Tuple<int, double, double>> pending = new List<Tuple<int, double, double>>();
 		private PowerBoardCaptureCollection captures = new PowerBoardCaptureCollection();
@@ -36,6 +38,7 @@ namespace PrilaTro.ChartHelpers
 		private AxStrip strip;
 		private double arrayX;
 		private bool applying;
+		private bool showCube;
 
 		/// <summary>
 		/// Guards ActiveChannels, which maps each queried command to its channels and the value Index each reads.
@@ -46,6 +49,7 @@ namespace PrilaTro.ChartHelpers
 
 		public ChartFeeder()
 		{
+			Size = new Size(340, 392);
 			for (int i = 0; i < ChannelCount; i++)
 			{
 				int channel = i;
@@ -64,6 +68,9 @@ namespace PrilaTro.ChartHelpers
 			btnConfig.Location = new Point(46, 4 + 26 * ChannelCount);
 			btnConfig.Click += (s, e) => { Apply(defaultChoice); ChoiceChanged(); };
 			Controls.Add(btnConfig);
+			cube.Bounds = new Rectangle(4, 34 + 26 * ChannelCount, 332, 146);
+			cube.Anchor = AnchorStyles.Top | AnchorStyles.Bottom | AnchorStyles.Left | AnchorStyles.Right;
+			Controls.Add(cube);
 			FillCombos();
 		}
 
@@ -133,6 +140,16 @@ namespace PrilaTro.ChartHelpers
 		public bool ShowDigitalOutputs { get; set; }
 		public bool ShowAnalogInputs { get; set; }
 		public bool ShowPulseInputs { get; set; }
+
+		/// <summary>
+		/// Shows the 3D cube in the room below the channels. Nothing turns it on, and no query for its angles is known, so
+		/// it stays at rest.
+		/// </summary>
+		public bool ShowCube
+		{
+			get { return showCube; }
+			set { showCube = value; cube.Visible = value; }
+		}
 
 		// Groups that nothing turns on and no query is known for.
 		public bool ShowBMS { get; set; }
