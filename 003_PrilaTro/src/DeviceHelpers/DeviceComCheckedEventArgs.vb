@@ -8,7 +8,7 @@ Public Class DeviceComCheckedEventArgs
     Public Property PortStatus As ComPortStatus = ComPortStatus.None
     Public Property ErrorDescription As String = ""
 
-    Public Sub New(ByVal portName As String, ByVal portStatus As ComPortStatus, ByVal errorDescription As String)
+    Public Sub New(ByVal portName As String, ByVal portStatus As ComPortStatus, Optional ByVal errorDescription As String = "")
         Me.PortName = portName
         Me.PortStatus = portStatus
         Me.ErrorDescription = errorDescription

@@ -137,7 +137,8 @@ Public Class RoboRunDevice
         End Set
     End Property
 
-    Private WithEvents worker As New BackgroundWorker
+    ' Both flags are set here, so Disconnect and SetPort may run before the first Connect.
+    Private WithEvents worker As New BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
 
     Public Sub Connect()
         If DesignMode Then Exit Sub
@@ -568,6 +569,10 @@ End Class
 Public Interface iDeviceEventArgs
     ReadOnly Property Port() As String
 End Interface
+' The types below stand again, fuller, in DeviceEvents.vb, DeviceEventArgs.vb, DeviceDataReceivedEventArgs.vb,
+' DeviceCommandEventArgs.vb, ComPortStatus.vb and DeviceComCheckedEventArgs.vb, which every caller uses: these
+' copies stay out of the build.
+#If False Then
 Public Class DeviceEventArgs : Inherits EventArgs
     Implements iDeviceEventArgs
     Private _port As String
@@ -679,5 +684,6 @@ Public Class DeviceComCheckedEventArgs : Inherits EventArgs
     End Sub
 End Class
 
+#End If
 #End Region
 End Namespace
