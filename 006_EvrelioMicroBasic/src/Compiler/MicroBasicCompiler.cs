@@ -20,9 +20,9 @@ namespace Evrelio.MicroBasic.Compiler {
         if (!string.IsNullOrEmpty(line) && !line.StartsWith("'")) {
           break;
         }
-        // Adds 2 per dropped line for the CRLF. For example, dropping "'a" and "" gives
-        // blockOffset 2 and sourceOffset 6.
-        sourceOffset += line.Length + 2;
+        // Adds each dropped line and its line break. For example, dropping "'a" and "" with CRLF
+        // gives blockOffset 2 and sourceOffset 6.
+        sourceOffset += sourceLines[blockOffset].Length + Environment.NewLine.Length;
       }
       var sb = new StringBuilder();
       for (int i = blockOffset; i < sourceLines.Length; i++) {
@@ -51,8 +51,8 @@ namespace Evrelio.MicroBasic.Compiler {
       if (sourceTree == null) return;
 
       foreach (var item in context.ParseTree.ParserMessages) {
-        if (item.Level == ParserErrorLevel.Error) context.AddError(item.Message, new SourceSpan(item.Location, 0));
-        else if (item.Level == ParserErrorLevel.Warning) context.AddWarning(item.Message, new SourceSpan(item.Location, 0));
+        if (item.Level == ErrorLevel.Error) context.AddError(item.Message, new SourceSpan(item.Location, 0));
+        else if (item.Level == ErrorLevel.Warning) context.AddWarning(item.Message, new SourceSpan(item.Location, 0));
       }
 
       if (sourceTree.Root == null) {

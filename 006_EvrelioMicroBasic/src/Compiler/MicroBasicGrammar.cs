@@ -33,12 +33,12 @@ namespace Evrelio.MicroBasic.Compiler
             var number = new NumberLiteral("Number", NumberOptions.IntOnly); //define numeric constant terminal
             number.AddPrefix("0x", NumberOptions.Hex); //hex number
             number.AddPrefix("0b", NumberOptions.Binary); //binary number
-            number.AstNodeType = typeof(CompilerUnits.NumberCompilerUnit);
+            number.AstConfig.NodeType = typeof(CompilerUnits.NumberCompilerUnit);
 
             // String literals use C# syntax, escapes included, but the grammar only accepts them
             // as Print arguments.
             var stringLiteral = TerminalFactory.CreateCSharpString("StringLitral");
-            stringLiteral.AstNodeType = typeof(CompilerUnits.StringCompilerUnit);
+            stringLiteral.AstConfig.NodeType = typeof(CompilerUnits.StringCompilerUnit);
 
             IdentifierTerminal identifier = new IdentifierTerminal("Identifier");
             #endregion
@@ -190,7 +190,7 @@ namespace Evrelio.MicroBasic.Compiler
             // same input.
             directivesOpt.Rule = directives | Empty | comment;
 
-            directives.Rule = MakeStarRule(directives, NewLine, directive, TermListOptions.AllowEmpty);
+            directives.Rule = MakeStarRule(directives, NewLine, directive);
 
             // The two keywords are added separately, so "Option" and "Explicit" may be separated
             // by whitespace like any other tokens.
@@ -214,7 +214,7 @@ namespace Evrelio.MicroBasic.Compiler
 
             #region 3.b.Script Statement Body Rules
             #region Statement Rules
-            statements.Rule = MakeStarRule(statements, NewLine, statement, TermListOptions.AllowEmpty);
+            statements.Rule = MakeStarRule(statements, NewLine, statement);
 
             // Because of the Empty alternative, a line may be empty and a block body may contain
             // nothing.
@@ -477,6 +477,20 @@ namespace Evrelio.MicroBasic.Compiler
 
             Root = program;
             #endregion
+        }
+
+        // Irony 1.5.3 wants a node type on every term; the compiler units expect a term without one to get no node.
+        // Children are built first, so a unit's Init finds their nodes.
+        public override void BuildAst(LanguageData language, ParseTree parseTree)
+        {
+            if (parseTree.Root != null) BuildAst(parseTree.Root);
+        }
+
+        private static void BuildAst(ParseTreeNode treeNode)
+        {
+            foreach (var child in treeNode.ChildNodes) BuildAst(child);
+            var nodeType = treeNode.Term.AstConfig.NodeType;
+            if (nodeType != null) ((Irony.Ast.AstNode)Activator.CreateInstance(nodeType)).Init(null, treeNode);
         }
     }
 }

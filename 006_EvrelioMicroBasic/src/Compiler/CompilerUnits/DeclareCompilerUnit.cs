@@ -105,7 +105,7 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
             this.Variable.Length = 2;
           }
         }
-        context.DeclareVariable((AstNode) this, this.Variable);
+        context.DeclareVariable(this, this.Variable);
       }
     }
 

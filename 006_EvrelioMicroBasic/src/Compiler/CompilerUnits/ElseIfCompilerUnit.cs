@@ -117,7 +117,7 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
       else
       {
         // Label for the false path: the next branch in the chain, or the end if there is none.
-        string label = context.CreateLabel((AstNode) this);
+        string label = context.CreateLabel(this);
         this.Condition.CreateTokens(context);
         context.AddToken( new GotoToken(this.Span, label, DeviceCommand.JUMPIFFALSE));
         this.Statements.CreateTokens(context);

@@ -239,9 +239,9 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
       this.Variable.CreateTokens(context, CompilerVariableUsage.SetValue);
       this.CreateEndTokens(context, CompilerVariableUsage.SetValue);
       this.CreateStepTokens(context, CompilerVariableUsage.SetValue);
-      this.ConditionLabel = context.CreateLabel((AstNode) this);
-      this.ContinueLabel = context.CreateLabel((AstNode) this);
-      this.ExitLabel = context.CreateLabel((AstNode) this);
+      this.ConditionLabel = context.CreateLabel(this);
+      this.ContinueLabel = context.CreateLabel(this);
+      this.ExitLabel = context.CreateLabel(this);
       context.AddToken( new LabelToken(this.ConditionLabel));
       context.AddComment("For loop condition", new object[0]);
       // Exit test: (step >= 0 and var > end) or (step < 0 and var < end). With start 1, end 3,
@@ -290,7 +290,7 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
       if (usage == CompilerVariableUsage.SetValue)
         this.EndValue.CreateTokens(context);
       context.AddToken( new ConstToken(context.GetVariableAddress(this.EndVariable)));
-      DeviceCommand deviceCommand = usage == CompilerVariableUsage.GetValue ? DeviceCommand.GETINT : DeviceCommand.SETINT;
+      DeviceCommand deviceCommand = usage == CompilerVariableUsage.GetValue ? DeviceCommand.ILOAD : DeviceCommand.ISTORE;
       context.AddToken(deviceCommand);
     }
 
@@ -309,7 +309,7 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
           context.AddToken( new ConstToken(1));
       }
       context.AddToken( new ConstToken(context.GetVariableAddress(this.StepVariable)));
-      DeviceCommand deviceCommand = usage == CompilerVariableUsage.GetValue ? DeviceCommand.GETINT : DeviceCommand.SETINT;
+      DeviceCommand deviceCommand = usage == CompilerVariableUsage.GetValue ? DeviceCommand.ILOAD : DeviceCommand.ISTORE;
       context.AddToken(deviceCommand);
     }
 
@@ -317,9 +317,9 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
     {
       this.InitialValue.CreateTokens(context);
       this.Variable.CreateTokens(context, CompilerVariableUsage.SetValue);
-      this.ConditionLabel = context.CreateLabel((AstNode) this);
-      this.ContinueLabel = context.CreateLabel((AstNode) this);
-      this.ExitLabel = context.CreateLabel((AstNode) this);
+      this.ConditionLabel = context.CreateLabel(this);
+      this.ContinueLabel = context.CreateLabel(this);
+      this.ExitLabel = context.CreateLabel(this);
       context.AddToken( new LabelToken(this.ConditionLabel));
       context.AddComment("For loop condition", new object[0]);
       // In the andwhile form, the end expression is a condition evaluated on every pass; a false

@@ -74,8 +74,8 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
                 op = treeNode.ChildNodes[0].Token.ValueString;
             }
 
-            // Any operator other than "--" compiles as ADD.
-            _command = op == "--" ? DeviceCommand.SUB : DeviceCommand.ADD;
+            // Any operator other than "--" compiles as INC.
+            _command = op == "--" ? DeviceCommand.DEC : DeviceCommand.INC;
         }
 
         /// <summary>

@@ -151,9 +151,9 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
                 // Boolean and integer variables live in separate address spaces, so the opcode
                 // must match the type. GetValue loads; any other usage stores.
                 if (context.GetVariableType(Variable.Name) == CompilerVariableType.Boolean)
-                    loadCommand = usage == CompilerVariableUsage.GetValue ? DeviceCommand.LOADBVAR : DeviceCommand.STSB;
+                    loadCommand = usage == CompilerVariableUsage.GetValue ? DeviceCommand.BLOAD : DeviceCommand.BSTORE;
                 else
-                    loadCommand = usage == CompilerVariableUsage.GetValue ? DeviceCommand.LOADVAR : DeviceCommand.STSV;
+                    loadCommand = usage == CompilerVariableUsage.GetValue ? DeviceCommand.ILOAD : DeviceCommand.ISTORE;
 
                 if (!Variable.IsArray)
                 {
