@@ -5,7 +5,7 @@ using Irony.Parsing;
 
 namespace Irony.Ast
 {
-    public class AstNode : IAstNodeInit
+    public class AstNode
     {
         public AstNode Parent;
         public SourceSpan Span;
@@ -15,11 +15,6 @@ namespace Irony.Ast
         {
             Span = treeNode.Span;
             treeNode.AstNode = this;
-        }
-
-        void IAstNodeInit.Init(AstContext context, ParseTreeNode parseNode)
-        {
-            Init(null, parseNode);
         }
     }
 }
