@@ -65,6 +65,7 @@ namespace Evrelio.MicroBasic
       {
         components.Dispose();
       }
+      System.Windows.Forms.Application.Idle -= Application_Idle;
       base.Dispose(disposing);
     }
 

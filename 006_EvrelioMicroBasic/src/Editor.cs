@@ -558,7 +558,7 @@ namespace Evrelio.MicroBasic
       s.AppendFormat("{0} Errors Occurred\n", _parseTree.ParserMessages.Count);
       s.AppendLine("=====================");
 
-      foreach (ParserMessage M in _parseTree.ParserMessages)
+      foreach (LogMessage M in _parseTree.ParserMessages)
         s.AppendFormat("- {0,5} | {1,5} | {2}\n", M.Location.ToString(), M.ParserState.ToString(), M.Message);
 
       MessageBox.Show(this, s.ToString(), "Compilation Errors");

@@ -6,6 +6,7 @@ using Evrelio.MicroBasic.Compiler;
 using Evrelio.MicroBasic.Compiler.Common;
 using Evrelio.MicroBasic.Simulation;
 using Xunit;
+using static PrilaTro.Parts.Tests.MicroBasic.MicroBasicTest;
 
 namespace PrilaTro.Parts.Tests.MicroBasic
 {
@@ -14,9 +15,11 @@ namespace PrilaTro.Parts.Tests.MicroBasic
     public enum TestCommand { _G = 0, _GO = 0 }
     public enum TestValue { _A = 0, _MOTAMPS = 0 }
 
-    public class MicroBasicCompilerTests
+    // Scripts, the compiler and the simulator console, as the editor joins them; the constants list is registered before
+    // any of them runs.
+    internal static class MicroBasicTest
     {
-        static MicroBasicCompilerTests()
+        static MicroBasicTest()
         {
             CompilerHelper.AddAndActivateList("test", TestConfig._EE, TestCommand._G, TestValue._A);
         }
@@ -34,7 +37,7 @@ namespace PrilaTro.Parts.Tests.MicroBasic
         }
 
         // Runs the byte code in the simulator console window, as the editor's Simulate does, and returns what it printed.
-        internal static string Run(byte[] code, Action<Form> whileRunning = null)
+        internal static string Run(byte[] code)
         {
             using (var console = new MicroBasicSimulatorConsole())
             {
@@ -45,14 +48,17 @@ namespace PrilaTro.Parts.Tests.MicroBasic
                 for (int i = 0; i < 1000 && worker.IsAlive; i++)
                 {
                     Application.DoEvents();
-                    if (whileRunning != null) whileRunning(console);
                     Thread.Sleep(10);
                 }
                 Assert.False(worker.IsAlive);
                 return console.Controls[0].Text;
             }
         }
+    }
 
+    [Collection("MicroBasic")]
+    public class MicroBasicCompilerTests
+    {
         static readonly string FullScript = Script(
             "' squares, flags and a loop",
             "Option Explicit",

@@ -3,10 +3,11 @@ using System.Linq;
 using System.Windows.Forms;
 using Evrelio.MicroBasic.Simulation;
 using Xunit;
-using static PrilaTro.Parts.Tests.MicroBasic.MicroBasicCompilerTests;
+using static PrilaTro.Parts.Tests.MicroBasic.MicroBasicTest;
 
 namespace PrilaTro.Parts.Tests.MicroBasic
 {
+    [Collection("MicroBasic")]
     public class MicroBasicRuleTests
     {
         static string Printed(params string[] lines)
