@@ -86,6 +86,9 @@ namespace PrilaTro.Parts.Tests.MicroBasic
         // test fails rather than waits.
         static void AnswerFileDialog(string path)
         {
+            // Mono's dialog falls back on the desktop folder when the editor's samples folder is missing, and stops at a
+            // message box when a new machine has no desktop folder either.
+            Directory.CreateDirectory(Environment.GetFolderPath(Environment.SpecialFolder.Desktop));
             var timer = new System.Windows.Forms.Timer { Interval = 300 };
             int ticksSinceAnswer = -1;
             timer.Tick += (s, e) =>
