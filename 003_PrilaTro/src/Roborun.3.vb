@@ -414,7 +414,7 @@ Partial Public Class Roborun
         End Try
     End Sub
 
-    Private Sub btnLoadFromController_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnLoadFromController_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLoadFromController.Click
         LoadFromController()
     End Sub
 
@@ -479,14 +479,14 @@ Partial Public Class Roborun
         End Try
     End Sub
 
-    Private Sub btnSaveToController_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnSaveToController_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveToController.Click
         TreeAliases = GetAliasesTree(True)
         LoadAliases()
 
         SaveToController(True)
     End Sub
 
-    Private Sub btnSaveToDisk_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnSaveToDisk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnSaveToDisk.Click
         TreeAliases = GetAliasesTree(True)
         LoadAliases()
 
@@ -567,7 +567,7 @@ Partial Public Class Roborun
     End Sub
 
 
-    Private Sub btnLoadFromDisk_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub btnLoadFromDisk_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles btnLoadFromDisk.Click
         ' The current version defaults to 2 when the dropdown holds no readable version.
         Dim currentVersion As Double = If(GetVersionNumber(ddlPowerBoard.SelectedItem), 2)
 
@@ -633,7 +633,7 @@ Partial Public Class Roborun
 
     Private Sub SendButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) _
         Handles SendButton6.Click, SendButton5.Click, SendButton4.Click, SendButton3.Click, SendButton2.Click, SendButton1.Click, _
-        SendButton10.Click, SendButton9.Click, btnSend1.Click, btnSend5.Click, btnSend4.Click, btnSend2.Click, btnSend3.Click
+        SendButton10.Click, SendButton9.Click, SendButton8.Click, SendButton7.Click, btnSend1.Click, btnSend5.Click, btnSend4.Click, btnSend2.Click, btnSend3.Click
         Dim button As Button = CType(sender, Button)
         If button Is Nothing Then Return
 
@@ -655,7 +655,7 @@ Partial Public Class Roborun
 
     Private Sub TxData_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) _
         Handles TxData6.KeyPress, TxData5.KeyPress, TxData4.KeyPress, TxData3.KeyPress, TxData2.KeyPress, TxData1.KeyPress, _
-        TxData10.KeyPress, TxData9.KeyPress, txtSend1.KeyPress, txtSend5.KeyPress, txtSend4.KeyPress, txtSend2.KeyPress, txtSend3.KeyPress
+        TxData10.KeyPress, TxData9.KeyPress, TxData8.KeyPress, TxData7.KeyPress, txtSend1.KeyPress, txtSend5.KeyPress, txtSend4.KeyPress, txtSend2.KeyPress, txtSend3.KeyPress
         If e.KeyChar = vbCr Then
             Dim textBox As TextBox = CType(sender, TextBox)
             If textBox Is Nothing Then Return
@@ -674,7 +674,7 @@ Partial Public Class Roborun
         End If
     End Sub
 
-    Private Sub StopButton_Click(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub StopButton_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles StopButton.Click
         device.SendCommand("#")
     End Sub
 

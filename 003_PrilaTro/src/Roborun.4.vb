@@ -572,9 +572,9 @@ Partial Public Class Roborun
 	''' </summary>
 	Public Function GetLiveInput(ByVal rangeEditorType As RangeEditorType) As String() Implements IRangeEditorSupport.GetLiveInput
 		Select Case rangeEditorType
-			Case RangeEditorType.AnalogInput
+			Case RangeEditorType.AIN
 				Return device.PopAllCommandsAndClear("AI")
-			Case RangeEditorType.PulseInput
+			Case RangeEditorType.PIN
 				Return device.PopAllCommandsAndClear("PI")
 		End Select
 		Throw New ArgumentException("Invalid range editor type.")

@@ -128,8 +128,8 @@ Partial Public Class Roborun
                             Dim nc As New NodeConfig
                             nc.Command = New DeviceCommand
                             nc.Command.CommandText = ""
-                            nc.Command.ArgumentType = DeviceCommandArgumentsType.none
-                            nc.ControlType = ControlType.TextBox
+                            nc.Command.ArgumentType = DeviceCommandArgumentsType.String
+                            nc.ControlType = ControlType.StringTextBox
                             node.Tag = nc
                             Dim tb As New NodeStringTextBox()
                             node.Control = tb

@@ -77,15 +77,16 @@ Partial Public Class Roborun
         task.SetProgressStyle(ProgressBarStyle.Continuous)
         task.SetProgress(0, files.Count - 1)
 
-        ' completedResponse is set only when the reply echoes the current request, which is what
-        ' ends the wait. Every response is still added to responseData, which becomes the file
-        ' content.
-        handler = Sub(command As String, response As String)
-                      If command = requestCommand Then
-                          completedResponse = response
-                      End If
-
-                      responseData.Append(response)
+        ' completedResponse is set by the closing + or - reply, which ends the wait. Every other
+        ' line is added to responseData, which becomes the file content.
+        handler = Sub(sender As Object, e2 As DeviceCommandEventArgs)
+                      SyncLock readingFileTaskLock
+                          If e2.Command = RoboRunDevice.PlusMinusResponse Then
+                              completedResponse = e2.Arguments
+                          Else
+                              responseData.AppendLine(e2.Arguments)
+                          End If
+                      End SyncLock
                   End Sub
 
         'Read all files
@@ -395,6 +396,8 @@ Partial Public Class Roborun
 
     End Sub
 
+    ' The SD card handlers below stand again, full, in Roborun.5.vb and above: these copies stay out of the build.
+#If False Then
     Private Sub fileViewer_FileListRequest(ByVal sender As Object, ByVal e As TreeDesigner.RequestEventArgs) Handles fileViewer.FileListRequest
     End Sub
 
@@ -406,6 +409,7 @@ Partial Public Class Roborun
 
     Private Sub fileViewer_FilesSaveRequest(ByVal sender As Object, ByVal e As TreeDesigner.RequestEventArgs)
     End Sub
+#End If
 
     <System.Diagnostics.DebuggerNonUserCode()> _
     Protected Overrides Sub Dispose(ByVal disposing As Boolean)

@@ -125,7 +125,7 @@ Partial Public Class Roborun
                 If firmwareSplitted.Item1 <> Decimal.Zero Then
                     ' retrieve all subfolders starting with 'v' (version folders)
                     Dim versionFolders As New List(Of Tuple(Of Decimal, String, String))()
-                    For Each dir In Directory.GetDirectories(TreesPath)
+                    For Each dir As String In Directory.GetDirectories(TreesPath)
                         Dim dirName As String = Path.GetFileName(dir)
                         If Not dirName.StartsWith("v", StringComparison.CurrentCultureIgnoreCase) Then
                             Continue For
@@ -504,6 +504,16 @@ Partial Public Class Roborun
 
     Private lkLoadAliases As New Object()
 
+    ' In being before any reply arrives: a board's tree loading replaces them.
+    Private leftTreeListener As New TreeHelpers.TreeCommandListener
+    Private rightTreeListener As New TreeHelpers.TreeCommandListener
+    Private lastControlBoard As String = ""
+    Private lastPowerBoard As String = ""
+    Private changingBoard As Boolean = False
+    Private objRevisionLock As New Object()
+    Private prevTab As TabPage = Nothing
+    Private lstOutData As List(Of TextBox)
+
     Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = My.Application.Info.ProductName
         lblApplicationTitle.Text = My.Application.Info.Title
@@ -592,7 +602,7 @@ Partial Public Class Roborun
 
 #Region "Pinouts"
 
-    Private frmPinout As Form = Nothing
+    Private frmPinout As TreeHelpers.PinoutForm = Nothing
 
 #End Region
 
