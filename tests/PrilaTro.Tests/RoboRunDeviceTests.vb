@@ -66,4 +66,17 @@ Public Class RoboRunDeviceTests
                        Assert.Equal("+", device.PopLastCommandAndClear(RoboRunDevice.PlusMinusResponse))
                    End Sub)
     End Sub
+
+    <Fact>
+    Public Sub SdCardLines_KeepTheWholeLine_AndEndOnTheCachedPlusMinusKey()
+        WithDevice(Sub(device, controller)
+                       Dim lines As New List(Of DeviceCommandEventArgs)
+                       AddHandler device.DeviceCommand, Sub(s, e) lines.Add(e)
+                       controller.Send("LOG1.TXT" & vbCr & "AI=1:2" & vbCr & "HLD" & vbCr & "-" & vbCr)
+                       Assert.True(Pump(Function() lines.Count >= 4))
+                       Assert.Equal({"LOG1.TXT", "AI=1:2", "HLD", "-"}, lines.Select(Function(e) e.Arguments))
+                       Dim plusMinus = RoboRunDevice.PlusMinusResponse
+                       Assert.Equal({"LOG1.TXT", "AI", plusMinus, plusMinus}, lines.Select(Function(e) e.Command))
+                   End Sub)
+    End Sub
 End Class
