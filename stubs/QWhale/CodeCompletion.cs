@@ -58,7 +58,6 @@ namespace QWhale.Editor.CodeCompletion
         internal void Show(Control owner, string text, Point screenPoint)
         {
             label.Text = text;
-            Text = text;
             Location = screenPoint;
             if (Owner == null) Owner = owner.FindForm();
             Show();

@@ -10,6 +10,7 @@ using Evrelio.MicroBasic;
 using Evrelio.MicroBasic.Compiler.Common;
 using Evrelio.MicroBasic.Simulation;
 using QWhale.Editor;
+using QWhale.Editor.CodeCompletion;
 using Xunit;
 using static PrilaTro.Parts.Tests.MicroBasic.MicroBasicTest;
 
@@ -232,7 +233,7 @@ namespace PrilaTro.Parts.Tests.MicroBasic
                 MoveMouseOver(host.Text, "count = ");
                 Assert.Equal(new[] { "flags Boolean 3 0", "count Integer 1 0" },
                     requests.Select(r => string.Format("{0} {1} {2} {3}", r.Variable.Name, r.Variable.Type, r.Variable.Length, r.Variable.Address)));
-                WaitFor(() => Application.OpenForms.Cast<Form>().FirstOrDefault(f => f.Visible && f.Text == "count = 14"));
+                WaitFor(() => Application.OpenForms.OfType<CodeCompletionHint>().FirstOrDefault(f => f.Visible && f.Controls[0].Text == "count = 14"));
             }
         }
 
