@@ -100,7 +100,6 @@ namespace QWhale.Editor
             try { text = File.ReadAllText(fileName).Replace("\r\n", "\n"); }
             catch (IOException) { return false; }
             catch (UnauthorizedAccessException) { return false; }
-            Source.Clear();
             Source.Load(text);
             return true;
         }
@@ -121,7 +120,7 @@ namespace QWhale.Editor
             hitInfo.Line = place.Y;
             hitInfo.Pos = place.X;
             hitInfo.String = line;
-            hitInfo.Item = new HitTestItem(lexer != null ? lexer.ParseLine(line) : new int[line.Length]);
+            hitInfo.Item = new HitTestItem(lexer.ParseLine(line));
             bool onText = place.X < line.Length && y >= at.Y && y < at.Y + Painter.FontHeight;
             hitInfo.HitTest = onText ? HitCode.Text : HitCode.None;
             hitInfo.Style = onText ? hitInfo.Item.TextData[place.X] : 0;
