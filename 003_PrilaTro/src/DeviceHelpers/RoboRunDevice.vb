@@ -137,8 +137,8 @@ Public Class RoboRunDevice
         End Set
     End Property
 
-    ' Both flags are set here, so Disconnect and SetPort may run before the first Connect.
-    Private WithEvents worker As New BackgroundWorker With {.WorkerReportsProgress = True, .WorkerSupportsCancellation = True}
+    ' Cancellable from the start, so Disconnect and SetPort may run before the first Connect.
+    Private WithEvents worker As New BackgroundWorker With {.WorkerSupportsCancellation = True}
 
     Public Sub Connect()
         If DesignMode Then Exit Sub
