@@ -24,6 +24,27 @@ namespace ConfigDefaultsReader
     /// </summary>
     public static partial class ConfigDefaults
     {
+        // ConfigDefaults.cs holds these defaults, with the same values, for every piece of the class: these copies stay out of the build.
+#if false
+        /// <summary>
+        /// sets the default wheelbase for the GVG
+        /// </summary>
+        private const int DFRPWHEELBASE = 60; // for gvg (old was next) 60 mm pg 12 of docs 0x3c.
+
+        /// <summary>
+        /// sets the default gear for the GVG
+        /// </summary>
+        private const int DFRPGEAR = 200; // copied other near
+        /// <summary>
+        /// sets the default wheel for the GVG
+        /// </summary>
+        private const int DFRPWHEEL = 20; // copied other near
+        /// <summary>
+        /// sets the default undervolt time 
+        /// </summary>
+        private const int DFUNDERVOLTLIMIT = 100; // A/D counts were 1024
+#endif
+
         /// <summary>
         /// Builds a new dictionary on each call, with one entry per parameter code, and each value
         /// list holds one element per channel or field. Assigning through the indexer means a code

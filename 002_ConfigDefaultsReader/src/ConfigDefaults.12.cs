@@ -9,6 +9,21 @@ namespace ConfigDefaultsReader
 	/// </summary>
 	public static partial class ConfigDefaults
 	{
+		// ConfigDefaults.cs holds these defaults, with the same values, for every piece of the class: these copies stay out of the build.
+#if false
+		/// <summary>
+		/// Shared defaults that several dictionary entries read, so a change here moves every entry
+		/// that uses them.
+		/// </summary>
+		static int DFRPWHEELBASE			= 60;
+		static int DFRPGEAR					=200;
+		static int DFRPWHEEL				= 20;
+		/// <summary>
+		/// Used well beyond UVL: MXPF, MXPR, ICAP, EPPR and CSRT also take this value, so raising
+		/// it changes all of them.
+		/// </summary>
+		static int DFUNDERVOLTLIMIT			=100;
+#endif
 		/// <summary>
 		/// Builds a fresh dictionary on every call, so a caller may edit the lists it gets back
 		/// without changing what the next caller receives.

@@ -10,6 +10,26 @@ namespace ConfigDefaultsReader
     /// </summary>
     public static partial class ConfigDefaults
     {
+        // ConfigDefaults.cs holds these defaults, with the same values, for every piece of the class: these copies stay out of the build.
+#if false
+        /// <summary>
+        /// Each of these constants feeds more than one key below, so changing one value changes
+        /// every parameter that uses it. DFRPWHEEL is the last octet of the default IP address and
+        /// also the wheel setting, and DFUNDERVOLTLIMIT fills UVL, MXPF, MXPR, ICAP, EPPR and CSRT
+        /// at once. To change only one of those parameters, put a literal in that entry and leave
+        /// the constant alone.
+        /// </summary>
+        private const int DFRPWHEELBASE = 60;
+        private const int DFRPGEAR = 200;
+        private const int DFRPWHEEL = 20;
+        /// <summary>
+        /// At 100, this constant sets the undervoltage limit, both power limits on both channels,
+        /// the integral cap, the encoder pulses-per-revolution on both channels and CSRT. A new
+        /// value here moves all of them together.
+        /// </summary>
+        private const int DFUNDERVOLTLIMIT = 100;
+#endif
+
         /// <summary>
         /// A new dictionary and new lists are built on each call, so a caller can change what it
         /// gets back without affecting later calls. Keys are unique here, because a duplicate key

@@ -8,6 +8,34 @@ namespace ConfigDefaultsReader
     /// </summary>
     public static partial class ConfigDefaults
     {
+        // ConfigDefaults.cs holds these defaults, with the same values, for every piece of the class: these copies stay out of the build.
+#if false
+        //default Rpwheel parameters and undervoltage trip limits for gdc1xxx and gdc3xxx
+        private const int DFRPWHEELBASE = 60;
+        /// <summary>
+        /// Gear ratio default for the RPGR entry in both tables. Both tables read this one
+        /// constant, so changing it changes the defaults for both controller families together.
+        /// </summary>
+        private const int DFRPGEAR = 200;
+        /// <summary>
+        /// Wheel default for the RPWD entry in both tables. Several other entries in both tables
+        /// also read this constant, so search for every use before changing it.
+        /// </summary>
+        private const int DFRPWHEEL = 20;
+        /// <summary>
+        /// This constant is the single value for UVL in the gdc3xxx table. It is also the value for
+        /// many other entries in both tables, including MXPF, MXPR, ICAP, EPPR and CSRT. Changing
+        /// it moves all of those defaults at once, in both families.
+        /// </summary>
+        private const int DFUNDERVOLTLIMIT = 100;
+        /// <summary>
+        /// This constant is used only for UVL in the gdc1xxx table. It keeps that family's under
+        /// voltage default separate from the shared constant above, so either can change without
+        /// touching the other.
+        /// </summary>
+        private const int DFUNDERVOLTLIMIT_GDC1XXX = 190;
+#endif
+
         /// <summary>
         /// gdcxxx00xxxxx.cfg
         /// </summary>

@@ -6,6 +6,33 @@ namespace ConfigDefaultsReader
 {
     public static partial class ConfigDefaults
     {
+        // ConfigDefaults.cs holds these defaults, with the same values, for every piece of the class: these copies stay out of the build.
+#if false
+        /// <summary>
+        /// Only RPWB reads this constant.
+        /// </summary>
+        private const Int32 DFRPWHEELBASE = 60;                        //mm 
+        /// <summary>
+        /// RPGR and both axes of VPH share this constant, so any change applies to all three values
+        /// together.
+        /// </summary>
+        private const Int32 DFRPGEAR = 200;
+        /// <summary>
+        /// Besides RPWD, this constant also fills the last entry of IPA. Changing the wheel default
+        /// therefore also changes the default address that IPA produces.
+        /// </summary>
+        private const Int32 DFRPWHEEL = 20;                            //mm
+
+        /// <summary>
+        /// This value is reused well beyond UVL. MXPF, MXPR, ICAP, EPPR, CSRT, SSF and MPW also
+        /// take it, so changing it here changes the defaults of all eight keys at once. Give a key
+        /// its own literal before changing this.
+        /// </summary>
+        private const Int32 DFUNDERVOLTLIMIT = 100;                 //0.1 voltsu
+        private const Int32 DFFOCPROPGAIN_NEW_PID_FOC = 3000;
+        private const Int32 DFFOCINTGAIN_NEW_PID_FOC = 300000;
+#endif
+
         //make a map of the default values
         public static Dictionary<string, List<Int32>> Getconfig_defaults_gim2xxx()
         {

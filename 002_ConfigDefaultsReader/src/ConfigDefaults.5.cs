@@ -7,6 +7,25 @@ namespace ConfigDefaultsReader
     /// </summary>
     public static partial class ConfigDefaults
     {
+        // ConfigDefaults.cs holds these defaults, with the same values, for every piece of the class: these copies stay out of the build.
+#if false
+        /// <summary>
+        /// Used only for RPWB.
+        /// </summary>
+        private const int DFRPWHEELBASE = 60;
+        /// <summary>
+        /// Shared by VPH and RPGR. Changing it changes both defaults together.
+        /// </summary>
+        private const int DFRPGEAR = 200;
+        private const int DFRPWHEEL = 20;
+        /// <summary>
+        /// Despite its name, this value is the default for many unrelated keys: UVL, MXPF, MXPR,
+        /// ICAP, EPPR, CSRT, SSF and MPW. Editing it changes all eight at once. Give a key its own
+        /// literal before changing it separately.
+        /// </summary>
+        private const int DFUNDERVOLTLIMIT = 100;
+#endif
+
         /// <summary>
         /// Builds a fresh dictionary and fresh lists on every call. A caller can edit the result
         /// without affecting later calls or other callers. Each list holds one value per channel or

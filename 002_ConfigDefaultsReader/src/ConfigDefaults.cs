@@ -19,58 +19,12 @@ namespace ConfigDefaultsReader {
         private const int DEF_MOLEX = HALL_ON_MOLEX;
 
         // Hall and encoder defaults
-        /// <summary>
-        /// Each of these constants feeds more than one key below, so changing one value changes
-        /// every parameter that uses it. DFRPWHEEL is the last octet of the default IP address and
-        /// also the wheel setting, and DFUNDERVOLTLIMIT fills UVL, MXPF, MXPR, ICAP, EPPR and CSRT
-        /// at once. To change only one of those parameters, put a literal in that entry and leave
-        /// the constant alone.
-        /// </summary>
-        //default Rpwheel parameters and undervoltage trip limits for gdc1xxx and gdc3xxx
-        /// <summary>
-        /// Only RPWB reads this constant.
-        /// </summary>
-        /// <summary>
-        /// Used only for RPWB.
-        /// </summary>
-        /// <summary>
-        /// sets the default wheelbase for the GVG
-        /// </summary>
-        /// <summary>
-        /// Shared defaults that several dictionary entries read, so a change here moves every entry
-        /// that uses them.
-        /// </summary>
         private const int DFRPWHEELBASE = 60;
         /// <summary>
         /// RPGR, RPWB and RPWD in the base defaults take their values from these three constants,
         /// so a change here moves those entries too.
         /// </summary>
-        /// <summary>
-        /// Gear ratio default for the RPGR entry in both tables. Both tables read this one
-        /// constant, so changing it changes the defaults for both controller families together.
-        /// </summary>
-        /// <summary>
-        /// RPGR and both axes of VPH share this constant, so any change applies to all three values
-        /// together.
-        /// </summary>
-        /// <summary>
-        /// Shared by VPH and RPGR. Changing it changes both defaults together.
-        /// </summary>
-        /// <summary>
-        /// sets the default gear for the GVG
-        /// </summary>
         private const int DFRPGEAR = 200;
-        /// <summary>
-        /// Wheel default for the RPWD entry in both tables. Several other entries in both tables
-        /// also read this constant, so search for every use before changing it.
-        /// </summary>
-        /// <summary>
-        /// Besides RPWD, this constant also fills the last entry of IPA. Changing the wheel default
-        /// therefore also changes the default address that IPA produces.
-        /// </summary>
-        /// <summary>
-        /// sets the default wheel for the GVG
-        /// </summary>
         private const int DFRPWHEEL = 20;
         /// <summary>
         /// Front and rear sensor distances default to the same value, 40.
@@ -99,44 +53,12 @@ namespace ConfigDefaultsReader {
         private const int MUL_DFPINCFG = int.MinValue;
 
         // Voltage defaults
-        /// <summary>
-        /// At 100, this constant sets the undervoltage limit, both power limits on both channels,
-        /// the integral cap, the encoder pulses-per-revolution on both channels and CSRT. A new
-        /// value here moves all of them together.
-        /// </summary>
-        /// <summary>
-        /// This constant is the single value for UVL in the gdc3xxx table. It is also the value for
-        /// many other entries in both tables, including MXPF, MXPR, ICAP, EPPR and CSRT. Changing
-        /// it moves all of those defaults at once, in both families.
-        /// </summary>
-        /// <summary>
-        /// This value is reused well beyond UVL. MXPF, MXPR, ICAP, EPPR, CSRT, SSF and MPW also
-        /// take it, so changing it here changes the defaults of all eight keys at once. Give a key
-        /// its own literal before changing this.
-        /// </summary>
-        /// <summary>
-        /// Despite its name, this value is the default for many unrelated keys: UVL, MXPF, MXPR,
-        /// ICAP, EPPR, CSRT, SSF and MPW. Editing it changes all eight at once. Give a key its own
-        /// literal before changing it separately.
-        /// </summary>
-        /// <summary>
-        /// sets the default undervolt time
-        /// </summary>
-        /// <summary>
-        /// Used well beyond UVL: MXPF, MXPR, ICAP, EPPR and CSRT also take this value, so raising
-        /// it changes all of them.
-        /// </summary>
         private const int DFUNDERVOLTLIMIT = 100;
         /// <summary>
         /// The GBL1 and GDC1 families use their own under-voltage floors, 350 and 190, in place of
         /// the general 100.
         /// </summary>
         private const int DFUNDERVOLTLIMIT_GBL1XXX = 350;
-        /// <summary>
-        /// This constant is used only for UVL in the gdc1xxx table. It keeps that family's under
-        /// voltage default separate from the shared constant above, so either can change without
-        /// touching the other.
-        /// </summary>
         private const int DFUNDERVOLTLIMIT_GDC1XXX = 190;
 
         // FOC Defaults
