@@ -5,6 +5,10 @@ using System.Windows.Forms;
 
 namespace PrilaTro.TreeDesigner
 {
+    // ProcessingDialog.cs declares this delegate too: this copy stays out of the build.
+#if false
+    public delegate void BackgroundTaskHandler(BackgroundTask task, DoWorkEventArgs e);
+#endif
 
     /// <summary>
     /// Values are distinct powers of two so they combine with |; None (0) selects no elements.
