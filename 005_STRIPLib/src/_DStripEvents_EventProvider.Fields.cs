@@ -1,6 +1,5 @@
 namespace STRIPLib
 {
-    using System;
     using System.Collections;
     using System.Runtime.InteropServices;
     using System.Runtime.InteropServices.ComTypes;

@@ -1,5 +1,3 @@
-using System;
-
 namespace PrilaTro.TreeHelpers.Controls
 {
 	/// <summary>
