@@ -7,7 +7,6 @@ using Xunit;
 
 namespace PrilaTro.Parts.Tests.TreeDesigner
 {
-    [Collection("WinForms")]
     public class SDCardFileViewerTests : IDisposable
     {
         // Device names: seconds since 1 Jan 2000 after the letters, and the size after ':'.

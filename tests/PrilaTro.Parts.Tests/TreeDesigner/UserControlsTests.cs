@@ -5,7 +5,6 @@ using Xunit;
 
 namespace PrilaTro.Parts.Tests.TreeDesigner
 {
-    [Collection("WinForms")]
     public class UserControlsTests
     {
         [Fact]
