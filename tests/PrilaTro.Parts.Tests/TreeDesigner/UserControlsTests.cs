@@ -1,4 +1,3 @@
-using System;
 using System.Linq;
 using System.Windows.Forms;
 using PrilaTro.TreeDesigner.UserControls;
@@ -6,7 +5,6 @@ using Xunit;
 
 namespace PrilaTro.Parts.Tests.TreeDesigner
 {
-    [Collection("WinForms")]
     public class UserControlsTests
     {
         [Fact]
