@@ -6,7 +6,7 @@ Public Class RoborunTests
     ''' Creates the main form as the program's start does (My.Application's OnCreateMainForm), shows
     ''' it, runs the body and closes it; an exception on the form's thread fails the test.
     ''' </summary>
-    Private Shared Sub WithMainForm(ByVal body As Action(Of Roborun))
+    Friend Shared Sub WithMainForm(ByVal body As Action(Of Roborun))
         UiThread.Run(Sub()
                          Dim failures As New List(Of Exception)
                          Dim onError As ThreadExceptionEventHandler = Sub(s, e) failures.Add(e.Exception)
@@ -17,7 +17,7 @@ Public Class RoborunTests
                              GetType(PrilaTro.My.MyApplication).GetMethod("OnCreateMainForm", flags).Invoke(app, Nothing)
                              Dim form = DirectCast(GetType(PrilaTro.My.MyApplication).GetProperty("MainForm", flags).GetValue(app), Roborun)
                              ' The form lists the Trees folder beside the program; the test host is not the program.
-                             Dim trees = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(RoborunTests).Assembly.Location), "Trees")
+                             Dim trees = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Trees")
                              IO.Directory.CreateDirectory(trees)
                              GetType(Roborun).GetField("_treesPath", flags).SetValue(form, trees & IO.Path.DirectorySeparatorChar)
                              form.Show()
