@@ -22,21 +22,13 @@ Public Class BoardTreeTests
     End Function
 
     ''' <summary>
-    ''' Types the path into the file dialog, as a user does (xdotool, as the editor tests do), again
-    ''' each second while it stays open; after 5 s it is closed, so the test fails rather than waits.
+    ''' Gives the next file dialog the path and presses its Save or Open button, as a user does.
     ''' </summary>
     Private Shared Function AnswerFileDialog(ByVal path As String) As Timer
-        Dim ticks = 0
         Return Answer(Of Form)(Sub(f)
                                    If TypeOf f Is Roborun Then Return
-                                   ticks += 1
-                                   If ticks > 50 Then
-                                       f.Close()
-                                   ElseIf ticks Mod 10 = 2 Then
-                                       Process.Start("xdotool", "key ctrl+a").WaitForExit()
-                                       Process.Start("xdotool", "type --delay 20 " & path).WaitForExit()
-                                       Process.Start("xdotool", "key Return").WaitForExit()
-                                   End If
+                                   Descendants(Of ComboBox)(f).First(Function(c) c.DropDownStyle = ComboBoxStyle.DropDown).Text = path
+                                   Descendants(Of Button)(f).First(Function(b) {"Save", "Open"}.Contains(b.Text.Replace("&", ""))).PerformClick()
                                End Sub)
     End Function
 
@@ -71,12 +63,12 @@ Public Class BoardTreeTests
         Return found
     End Function
 
-    Private Shared Function Labels(ByVal parent As Control) As List(Of String)
-        Dim texts = parent.Controls.OfType(Of Label)().Select(Function(l) l.Text).ToList()
+    Private Shared Function Descendants(Of T As Control)(ByVal parent As Control) As List(Of T)
+        Dim found = parent.Controls.OfType(Of T)().ToList()
         For Each child As Control In parent.Controls
-            texts.AddRange(Labels(child))
+            found.AddRange(Descendants(Of T)(child))
         Next
-        Return texts
+        Return found
     End Function
 
     Private Shared Function Field(Of T)(ByVal form As Roborun, ByVal name As String) As T
@@ -183,7 +175,7 @@ Public Class BoardTreeTests
                                               Assert.Equal("DOut2", form.lstDigitalOutputs.Items(1).Caption)
                                               form.btnViewPinout.PerformClick()
                                               Dim pinout = Application.OpenForms.OfType(Of PinoutForm)().Single()
-                                              Dim pinoutLabels = Labels(pinout)
+                                              Dim pinoutLabels = Descendants(Of Label)(pinout).Select(Function(l) l.Text).ToList()
                                               pinout.Close()
                                               Assert.Contains("Horn", pinoutLabels)
                                               Assert.Contains("DIN1", pinoutLabels)
@@ -192,7 +184,7 @@ Public Class BoardTreeTests
     End Sub
 
     <Fact>
-    Public Sub RunTab_HasTheTreesLists_AndChartsTheChosenCapture()
+    Public Sub RunTab_HasTheTreesLists_ChartsTheChosenCapture_AndSendsTheCommands()
         Using controller As New FakeController()
             WithBoards(controller, False, Sub(form, prompts)
                                               form.tabMain.SelectedTab = form.TabRun
@@ -210,6 +202,14 @@ Public Class BoardTreeTests
                                               Assert.True(Pump(Function() controller.Text.Contains("?A_") AndAlso controller.Text.EndsWith("# 10" & vbCr)), controller.Text)
                                               controller.Send("A=150:250" & vbCr)
                                               Assert.True(Pump(Function() form.chartDevice.LastX > 0))
+                                              ' The slider, the emergency stop and a digital output send their commands.
+                                              form.btnR2S1Plus.PerformClick()
+                                              form.btnEmergencyStop.PerformClick()
+                                              Dim led = form.lstDigitalOutputs.Items(0).Controls.OfType(Of PictureBox)().Single()
+                                              GetType(Control).GetMethod("OnClick", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(led, {EventArgs.Empty})
+                                              For Each request In {"!M 1 0", "!EX", "!D1 1"}
+                                                  Assert.True(Pump(Function() controller.Text.Contains(request & vbCr)), request)
+                                              Next
                                           End Sub)
         End Using
     End Sub
