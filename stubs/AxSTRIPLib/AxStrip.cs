@@ -1,30 +1,20 @@
-// Stand-in for the strip-chart ActiveX control (AxSTRIPLib.AxStrip; no COM here, and Mono's AxHost needs it). A plain
-// Control drawing on ZedGraph's chart (Mono's DataVisualization Chart is not implemented): one line per variable,
-// X scrolling so that the last XSpan units up to LastX stay in view, Y fitted to the points. Its methods are named
-// after the control's (005_STRIPLib/src/_DStrip.cs); OcxState only holds the designer's value.
-using System.ComponentModel;
+// Stand-in for the strip-chart ActiveX control (AxSTRIPLib.AxStrip; no COM here, and Mono's AxHost needs it). A Chart
+// of stubs/DataVisualization (Mono's is not implemented) drawing on its ZedGraph pane: one line per variable, X
+// scrolling so that the last XSpan units up to LastX stay in view, Y fitted to the points. Its methods are named after
+// the control's (005_STRIPLib/src/_DStrip.cs); OcxState only holds the designer's value.
 using System.Drawing;
 using System.Windows.Forms;
 using ZedGraph;
 
 namespace AxSTRIPLib
 {
-    public class AxStrip : Control, ISupportInitialize
+    public class AxStrip : System.Windows.Forms.DataVisualization.Charting.Chart
     {
-        private readonly ZedGraphControl chart = new ZedGraphControl { Dock = DockStyle.Fill, IsShowContextMenu = false };
         private double lastX;
         private double xSpan = 10;
 
         public AxStrip()
         {
-            GraphPane pane = chart.GraphPane;
-            pane.Title.IsVisible = false;
-            pane.XAxis.Title.IsVisible = false;
-            pane.YAxis.Title.IsVisible = false;
-            pane.Legend.IsVisible = false;
-            pane.XAxis.MajorGrid.IsVisible = true;
-            pane.YAxis.MajorGrid.IsVisible = true;
-            Controls.Add(chart);
             ShowView();
         }
 
@@ -58,7 +48,7 @@ namespace AxSTRIPLib
         /// <summary>Clears every variable's points; their colours stay.</summary>
         public void ClearAll()
         {
-            foreach (CurveItem curve in chart.GraphPane.CurveList)
+            foreach (CurveItem curve in Graph.GraphPane.CurveList)
                 curve.Clear();
             ShowView();
         }
@@ -66,25 +56,21 @@ namespace AxSTRIPLib
         public void set_VariableColor(short VariableID, Color p1)
         {
             Variable(VariableID).Color = p1;
-            chart.Invalidate();
+            Graph.Invalidate();
         }
 
         private CurveItem Variable(short index)
         {
-            return chart.GraphPane.CurveList[index.ToString()]
-                ?? chart.GraphPane.AddCurve(index.ToString(), new PointPairList(), Color.Black, SymbolType.None);
+            return Graph.GraphPane.CurveList[index.ToString()]
+                ?? Graph.GraphPane.AddCurve(index.ToString(), new PointPairList(), Color.Black, SymbolType.None);
         }
 
         private void ShowView()
         {
-            chart.GraphPane.XAxis.Scale.Min = lastX - xSpan;
-            chart.GraphPane.XAxis.Scale.Max = lastX;
-            chart.AxisChange();
-            chart.Invalidate();
+            Graph.GraphPane.XAxis.Scale.Min = lastX - xSpan;
+            Graph.GraphPane.XAxis.Scale.Max = lastX;
+            Graph.AxisChange();
+            Graph.Invalidate();
         }
-
-        void ISupportInitialize.BeginInit() { }
-
-        void ISupportInitialize.EndInit() { }
     }
 }
