@@ -2,7 +2,6 @@ Imports System.ComponentModel
 Imports System.IO
 Imports System.IO.Ports
 Imports System.Reflection
-Imports System.Text
 Imports System.Threading
 Imports PrilaTro.DeviceHelpers
 
@@ -35,7 +34,7 @@ Public Class FirmwareUpdateTests
                                        For Each box In Application.OpenForms.Cast(Of Form)().Where(Function(f) f.GetType().Name = "MessageBoxForm" AndAlso f.Visible AndAlso f.DialogResult = DialogResult.None).ToList()
                                            ' Mono's message box keeps its text in a private field.
                                            texts.Add(CStr(box.GetType().GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance).GetValue(box)))
-                                           box.Controls.OfType(Of Button)().OrderBy(Function(b) b.Text <> "Yes").First(Function(b) b.Text = "Yes" OrElse b.Text = "OK").PerformClick()
+                                           box.Controls.OfType(Of Button)().First(Function(b) b.Text = "Yes" OrElse b.Text = "OK").PerformClick()
                                        Next
                                    End Sub
             timer.Start()
