@@ -36,7 +36,7 @@ Public Class BoardTreeTests
     ''' Starts the program on the controller, which reports FBL2XXX:FBL2360 and a firmware 2.0, and
     ''' answers the "read controller configuration?" prompt; prompts counts how often it came.
     ''' </summary>
-    Private Shared Sub WithBoards(ByVal controller As FakeController, ByVal readConfiguration As Boolean, ByVal body As Action(Of Roborun, Func(Of Integer)))
+    Friend Shared Sub WithBoards(ByVal controller As FakeController, ByVal readConfiguration As Boolean, ByVal body As Action(Of Roborun, Func(Of Integer)))
         controller.Reply("?trn", "TRN=FBL2XXX:FBL2360" & vbCr)
         controller.Reply("?FID", "FID=Test v2.0 01/01/2026" & vbCr)
         RoborunTests.WithMainForm(Sub(form)
