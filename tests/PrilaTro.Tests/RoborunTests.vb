@@ -6,7 +6,7 @@ Public Class RoborunTests
     ''' Creates the main form as the program's start does (My.Application's OnCreateMainForm), shows
     ''' it, runs the body and closes it; an exception on the form's thread fails the test.
     ''' </summary>
-    Private Shared Sub WithMainForm(ByVal body As Action(Of Roborun))
+    Friend Shared Sub WithMainForm(ByVal body As Action(Of Roborun))
         UiThread.Run(Sub()
                          Dim failures As New List(Of Exception)
                          Dim onError As ThreadExceptionEventHandler = Sub(s, e) failures.Add(e.Exception)
