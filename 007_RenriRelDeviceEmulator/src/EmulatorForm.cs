@@ -158,7 +158,9 @@ namespace RenriRel.DeviceEmulator
                         txtLog.SelectionColor = Color.Black;
                         break;
                 }
-                txtLog.AppendText(text);
+                // Mono's RichTextBox starts no line at a lone "\r" (Windows' does), so each command and
+                // reply gets a "\r\n" here; what goes on the wire is unchanged.
+                txtLog.AppendText(text.Replace("\r\n", "\r").Replace("\r", "\r\n"));
 
                 txtLog.Select(txtLog.TextLength, 0);
                 txtLog.ScrollToCaret();

@@ -96,6 +96,11 @@ namespace PrilaTro.Parts.Tests.Emulator
             return received;
         }
 
+        public string[] LogLines()
+        {
+            return (string[])form.Invoke((Func<string[]>)(() => Field<RichTextBox>("txtLog").Lines));
+        }
+
         public void Dispose()
         {
             if (Pc != null) Pc.Close();
@@ -128,6 +133,18 @@ namespace PrilaTro.Parts.Tests.Emulator
         public void BoardQueryIsAnsweredWithTrn()
         {
             Assert.Equal("TRN=FBL2XXX:FBL2360\r", emulator.Exchange("?trn\r", r => r.EndsWith("\r")));
+        }
+
+        [Fact]
+        public void LogShowsEachCommandAndReplyOnItsOwnLine()
+        {
+            emulator.Exchange("?trn\r", r => r.EndsWith("\r"));
+            // The reply is logged just after it is written.
+            SpinWait.SpinUntil(() => Array.IndexOf(emulator.LogLines(), "TRN=FBL2XXX:FBL2360") >= 0, 2000);
+
+            var lines = emulator.LogLines();
+            Assert.Contains("?trn", lines);
+            Assert.Contains("TRN=FBL2XXX:FBL2360", lines);
         }
 
         [Fact]
