@@ -23,7 +23,8 @@ namespace Evrelio.MicroBasic.Simulation {
       rtfConsole.SelectionColor = color;
       // Moves the caret to the end so new text is appended in the chosen colour.
       rtfConsole.Select(rtfConsole.TextLength, 0);
-      rtfConsole.SelectedText = string.Format(format, args);
+      // Mono's RichTextBox starts no line at a lone "\r" (Windows' does), so a printed "\r" gets a "\r\n".
+      rtfConsole.SelectedText = string.Format(format, args).Replace("\r\n", "\r").Replace("\r", "\r\n");
       rtfConsole.ScrollToCaret();
     }
 

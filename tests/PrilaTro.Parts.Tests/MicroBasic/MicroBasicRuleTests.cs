@@ -46,6 +46,12 @@ namespace PrilaTro.Parts.Tests.MicroBasic
         }
 
         [Fact]
+        public void PrintedCarriageReturnStartsALine()
+        {
+            Assert.Equal("15\r\n", Printed("Dim a As Integer", "a = 15", "Print(a, \"\\r\")"));
+        }
+
+        [Fact]
         public void GoSubReturnsAfterTheCall()
         {
             Assert.Equal("3", Printed(
