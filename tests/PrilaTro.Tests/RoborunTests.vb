@@ -18,7 +18,6 @@ Public Class RoborunTests
                              Dim form = DirectCast(GetType(PrilaTro.My.MyApplication).GetProperty("MainForm", flags).GetValue(app), Roborun)
                              ' The form lists the Trees folder beside the program; the test host is not the program.
                              Dim trees = IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Trees")
-                             IO.Directory.CreateDirectory(trees)
                              GetType(Roborun).GetField("_treesPath", flags).SetValue(form, trees & IO.Path.DirectorySeparatorChar)
                              form.Show()
                              Try
