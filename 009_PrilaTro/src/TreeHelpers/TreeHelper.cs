@@ -3,6 +3,8 @@ using System.Collections.Generic;
 using System.Collections.Specialized;
 using System.IO;
 using System.Linq;
+using System.Reflection;
+using System.Runtime.Serialization;
 using System.Runtime.Serialization.Formatters.Binary;
 using System.Windows.Forms;
 using LidorSystems.IntegralUI.Lists;
@@ -132,6 +134,7 @@ namespace PrilaTro.TreeHelpers
             {
                 MemoryStream stream = new MemoryStream(buffer);
                 BinaryFormatter formatter = new BinaryFormatter();
+                formatter.Binder = new TagBinder();
                 Object o = formatter.Deserialize(stream);
                 node.Tag = o;
                 stream.Close();
@@ -498,6 +501,7 @@ namespace PrilaTro.TreeHelpers
             {
                 MemoryStream stream = new MemoryStream(buffer);
                 BinaryFormatter formatter = new BinaryFormatter();
+                formatter.Binder = new TagBinder();
                 Object o = formatter.Deserialize(stream);
 
                 tree.Tag = o;
@@ -1188,6 +1192,46 @@ namespace PrilaTro.TreeHelpers
             }
 
             return coll;
+        }
+
+        /// <summary>
+        /// Restricts the types that may be read from a stored tag string.
+        /// </summary>
+        private sealed class TagBinder : SerializationBinder
+        {
+            private static readonly Assembly[] allowedAssemblies =
+            {
+                typeof(TreeHelper).Assembly, typeof(NodeConfig).Assembly, typeof(TreeConfig).Assembly,
+                typeof(DeviceCommandArgumentsType).Assembly, typeof(PowerBoardTreeConfig).Assembly, typeof(TreeImageList).Assembly
+            };
+
+            public override Type BindToType(string assemblyName, string typeName)
+            {
+                Type type = Type.GetType(typeName + ", " + assemblyName, false);
+                if (type == null || !IsAllowed(type))
+                    throw new SerializationException("Type is not allowed in a tag string: " + typeName);
+                return type;
+            }
+
+            private static bool IsAllowed(Type type)
+            {
+                if (type.IsArray)
+                    return IsAllowed(type.GetElementType());
+                if (allowedAssemblies.Contains(type.Assembly) && !type.IsGenericType)
+                    return true;
+                if (type.IsGenericType)
+                {
+                    Type definition = type.GetGenericTypeDefinition();
+                    bool definitionAllowed = allowedAssemblies.Contains(definition.Assembly)
+                        || definition.Namespace == "System.Collections.Generic" || definition == typeof(Nullable<>);
+                    return definitionAllowed && type.GetGenericArguments().All(IsAllowed);
+                }
+                return type.IsPrimitive || type.IsEnum || type == typeof(string) || type == typeof(decimal)
+                    || type == typeof(DateTime) || type == typeof(TimeSpan) || type == typeof(Guid)
+                    || type == typeof(StringCollection) || type == typeof(System.Collections.ArrayList)
+                    || type == typeof(System.Collections.Hashtable) || type == typeof(ImageListStreamer)
+                    || type.Namespace == "System.Drawing";
+            }
         }
     }
 }

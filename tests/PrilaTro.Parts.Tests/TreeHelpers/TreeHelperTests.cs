@@ -4,6 +4,8 @@ using System.Collections.Specialized;
 using System.Drawing;
 using System.IO;
 using System.Linq;
+using System.Runtime.Serialization;
+using System.Runtime.Serialization.Formatters.Binary;
 using System.Windows.Forms;
 using System.Xml.Serialization;
 using PrilaTro.TreeHelpers;
@@ -62,6 +64,13 @@ namespace PrilaTro.Parts.Tests.TreeHelpers
             TreeHelper.LoadTree(tree, new MemoryStream());
             Assert.Equal(0, tree.Nodes.Count);
             Assert.Null(tree.Tag);
+
+            MemoryStream version = new MemoryStream();
+            new BinaryFormatter().Serialize(version, new Version(1, 2, 3));
+            string text = File.ReadAllText(TreeFile);
+            int start = text.IndexOf("TagString=\"") + "TagString=\"".Length;
+            text = text.Substring(0, start) + NodeConfigHelper.HexEncode(version.ToArray()) + text.Substring(text.IndexOf('"', start));
+            Assert.Throws<SerializationException>(() => TreeHelper.LoadTree(new TreeView(), new MemoryStream(System.Text.Encoding.UTF8.GetBytes(text))));
         }
 
         [Fact]
