@@ -1,7 +1,7 @@
 // Stand-in for the strip-chart ActiveX control (AxSTRIPLib.AxStrip; no COM here, and Mono's AxHost needs it). A Chart
 // of stubs/DataVisualization (Mono's is not implemented) drawing on its ZedGraph pane: one line per variable, X
 // scrolling so that the last XSpan units up to LastX stay in view, Y fitted to the points. Its methods are named after
-// the control's (005_STRIPLib/src/_DStrip.cs); OcxState only holds the designer's value.
+// the control's (STRIPLib/_DStrip.cs); OcxState only holds the designer's value.
 using System.Drawing;
 using System.Windows.Forms;
 using ZedGraph;

@@ -22,7 +22,7 @@ namespace PrilaTro.Parts.Tests.TreeHelpers
     /// </summary>
     public class TreeHelperTests
     {
-        static readonly string TreeFile = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../003_PrilaTro/src/Trees/FBL2XXX.xml"));
+        static readonly string TreeFile = Path.GetFullPath(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "../../../../../PrilaTro/Trees/FBL2XXX.xml"));
 
         private static TreeView LoadTree(TreeCommandListener listener)
         {
