@@ -109,8 +109,6 @@ namespace PrilaTro.TreeDesigner
 		/// </summary>
 		private void Worker_RunWorkerCompleted(object sender, RunWorkerCompletedEventArgs e)
 		{
-			BackgroundWorker worker = sender as BackgroundWorker;
-
 			if (e.Cancelled)
 				DialogResult = DialogResult.Cancel;
 			else if (e.Error != null)

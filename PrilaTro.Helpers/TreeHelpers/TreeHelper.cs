@@ -135,8 +135,7 @@ namespace PrilaTro.TreeHelpers
                 MemoryStream stream = new MemoryStream(buffer);
                 BinaryFormatter formatter = new BinaryFormatter();
                 formatter.Binder = new TagBinder();
-                Object o = formatter.Deserialize(stream);
-                node.Tag = o;
+                node.Tag = formatter.Deserialize(stream);
                 stream.Close();
             }
 
@@ -502,9 +501,8 @@ namespace PrilaTro.TreeHelpers
                 MemoryStream stream = new MemoryStream(buffer);
                 BinaryFormatter formatter = new BinaryFormatter();
                 formatter.Binder = new TagBinder();
-                Object o = formatter.Deserialize(stream);
 
-                tree.Tag = o;
+                tree.Tag = formatter.Deserialize(stream);
 
                 TreeConfig config = tree.Tag as TreeConfig;
 

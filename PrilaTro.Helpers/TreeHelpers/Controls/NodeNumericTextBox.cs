@@ -98,13 +98,12 @@ namespace PrilaTro.TreeHelpers.Controls
             set
             {
                 _configuration = value;
-                NodeControlConfig config = value;
 
 
-                Width = config.ControlWidth;
+                Width = value.ControlWidth;
                 // This needs Configuration assigned, since the ControlValue setter reads its
                 // limits and multiplier.
-                ControlValue = config.Default;
+                ControlValue = value.Default;
             }
         }
 
