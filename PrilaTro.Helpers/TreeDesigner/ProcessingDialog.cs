@@ -130,8 +130,8 @@ namespace PrilaTro.TreeDesigner
            
 			// Once cancel is requested, later reports are dropped so the "Cancelling..." state
 			// stays on screen.
-			BackgroundWorker info = sender as BackgroundWorker;
-			if (info.CancellationPending)
+			BackgroundWorker worker = sender as BackgroundWorker;
+			if (worker.CancellationPending)
 				return;
 			ProcessingInfo message = e.UserState as ProcessingInfo;
 

@@ -232,7 +232,7 @@ namespace PrilaTro.TreeDesigner.ChartHelpers
             Pen lastPen = null;
             Pen currentPen = rotationLinePen;
 
-            int numberOfHorizontalLines = 10;
+            int segmentsPerInterval = 10;
             float[] ys = new float[count];
             float[] xs = new float[count];
              
@@ -305,9 +305,9 @@ namespace PrilaTro.TreeDesigner.ChartHelpers
             {
                 // Each interval is drawn as 10 straight segments; at k = 10, xk equals h[i] and
                 // xkk is 0, so yy1 lands exactly on ys[i].
-                for (int k = 1; k <= numberOfHorizontalLines; k++)
+                for (int k = 1; k <= segmentsPerInterval; k++)
                 {
-                    float xk = h[i] * k / numberOfHorizontalLines;
+                    float xk = h[i] * k / segmentsPerInterval;
                     float xkk = h[i] - xk;
                     // Spline value at distance xk from the left point: linear interpolation
                     // between the two ys plus the curvature terms weighted by z.
