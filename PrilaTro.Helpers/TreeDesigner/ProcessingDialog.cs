@@ -109,8 +109,6 @@ namespace PrilaTro.TreeDesigner
 		/// </summary>
 		private void Worker_RunWorkerCompleted(object sender, RunWorkerCompletedEventArgs e)
 		{
-			BackgroundWorker worker = sender as BackgroundWorker;
-
 			if (e.Cancelled)
 				DialogResult = DialogResult.Cancel;
 			else if (e.Error != null)
@@ -132,8 +130,8 @@ namespace PrilaTro.TreeDesigner
            
 			// Once cancel is requested, later reports are dropped so the "Cancelling..." state
 			// stays on screen.
-			BackgroundWorker info = sender as BackgroundWorker;
-			if (info.CancellationPending)
+			BackgroundWorker worker = sender as BackgroundWorker;
+			if (worker.CancellationPending)
 				return;
 			ProcessingInfo message = e.UserState as ProcessingInfo;
 
