@@ -1197,11 +1197,7 @@ namespace PrilaTro.TreeHelpers
         /// </summary>
         private sealed class TagBinder : SerializationBinder
         {
-            private static readonly Assembly[] allowedAssemblies =
-            {
-                typeof(TreeHelper).Assembly, typeof(NodeConfig).Assembly, typeof(TreeConfig).Assembly,
-                typeof(DeviceCommandArgumentsType).Assembly, typeof(PowerBoardTreeConfig).Assembly, typeof(TreeImageList).Assembly
-            };
+            private static readonly Assembly treeAssembly = typeof(TreeHelper).Assembly;
 
             public override Type BindToType(string assemblyName, string typeName)
             {
@@ -1215,12 +1211,12 @@ namespace PrilaTro.TreeHelpers
             {
                 if (type.IsArray)
                     return IsAllowed(type.GetElementType());
-                if (allowedAssemblies.Contains(type.Assembly) && !type.IsGenericType)
+                if (type.Assembly == treeAssembly && !type.IsGenericType)
                     return true;
                 if (type.IsGenericType)
                 {
                     Type definition = type.GetGenericTypeDefinition();
-                    bool definitionAllowed = allowedAssemblies.Contains(definition.Assembly)
+                    bool definitionAllowed = definition.Assembly == treeAssembly
                         || definition.Namespace == "System.Collections.Generic" || definition == typeof(Nullable<>);
                     return definitionAllowed && type.GetGenericArguments().All(IsAllowed);
                 }
