@@ -1019,7 +1019,7 @@ namespace Evrelio.MicroBasic
       for (int i = startLine; i <= endLine; i++)
       {
         var line = source.Lines[i];
-        var newLine = line.TrimStart((char[])null);
+        var newLine = line.TrimStart(null);
         startCol = Math.Min(startCol, source.Lines[i].Length - newLine.Length);
       }
       if (startCol == int.MaxValue) startCol = 0;

@@ -94,7 +94,7 @@ namespace MeldaTor
 							__JKJoystick_SinkHelper helper = (__JKJoystick_SinkHelper)m_aEventSinkHelpers[i];
 							// Helpers registered for other events hold null here and are skipped;
 							// a delegate never added matches nothing.
-							if (helper.m_CoolieChangedDelegate == null || !((Delegate)helper.m_CoolieChangedDelegate).Equals(value))
+							if (helper.m_CoolieChangedDelegate == null || !helper.m_CoolieChangedDelegate.Equals(value))
 							{
 								continue;
 							}
@@ -168,7 +168,7 @@ namespace MeldaTor
 						for (int i = 0; i < count; i++)
 						{
 							__JKJoystick_SinkHelper helper = (__JKJoystick_SinkHelper)m_aEventSinkHelpers[i];
-							if (helper.m_PosChangeDelegate == null || !((Delegate)helper.m_PosChangeDelegate).Equals(value))
+							if (helper.m_PosChangeDelegate == null || !helper.m_PosChangeDelegate.Equals(value))
 							{
 								continue;
 							}
@@ -233,7 +233,7 @@ namespace MeldaTor
 						for (int i = 0; i < count; i++)
 						{
 							__JKJoystick_SinkHelper helper = (__JKJoystick_SinkHelper)m_aEventSinkHelpers[i];
-							if (helper.m_ButtonReleasedDelegate == null || !((Delegate)helper.m_ButtonReleasedDelegate).Equals(value))
+							if (helper.m_ButtonReleasedDelegate == null || !helper.m_ButtonReleasedDelegate.Equals(value))
 							{
 								continue;
 							}
@@ -298,7 +298,7 @@ namespace MeldaTor
 						for (int i = 0; i < count; i++)
 						{
 							__JKJoystick_SinkHelper helper = (__JKJoystick_SinkHelper)m_aEventSinkHelpers[i];
-							if (helper.m_ButtonPressedDelegate == null || !((Delegate)helper.m_ButtonPressedDelegate).Equals(value))
+							if (helper.m_ButtonPressedDelegate == null || !helper.m_ButtonPressedDelegate.Equals(value))
 							{
 								continue;
 							}

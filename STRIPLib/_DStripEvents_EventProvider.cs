@@ -25,7 +25,7 @@ namespace STRIPLib
          m_ConnectionPointContainer.FindConnectionPoint (
            ref guid_DStripEvents, out tmp);
            
-         m_ConnectionPoint = (System.Runtime.InteropServices.ComTypes.IConnectionPoint)tmp;
+         m_ConnectionPoint = tmp;
          
          // Init always starts a new, empty helper list, so it must only run when no helpers are
          // tracked. The add_ methods ensure this by calling it only while m_ConnectionPoint is

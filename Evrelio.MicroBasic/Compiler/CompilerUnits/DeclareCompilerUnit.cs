@@ -81,11 +81,11 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
     {
       if (CompilerHelper.IsNamedConstant(this.Variable.Name))
       {
-        context.AddError(string.Format("'{0}' is a named constant and could not be used as variable name", (object) this.Variable.Name), this.NameSpan);
+        context.AddError(string.Format("'{0}' is a named constant and could not be used as variable name", this.Variable.Name), this.NameSpan);
       }
       else if (this.Variable.Name.StartsWith("_"))
       {
-        context.AddError(string.Format("'{0}' is not a valid variable name, variables should not start with _ character.", (object) this.Variable.Name), this.NameSpan);
+        context.AddError(string.Format("'{0}' is not a valid variable name, variables should not start with _ character.", this.Variable.Name), this.NameSpan);
       }
       else
       {
@@ -99,7 +99,7 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
           }
           catch (Exception ex)
           {
-            context.AddError(string.Format("Array length should be constant expression -> {0}", (object) ex.Message), this.LengthSpan);
+            context.AddError(string.Format("Array length should be constant expression -> {0}", ex.Message), this.LengthSpan);
             // After reporting the error a placeholder length is set so the variable can still be
             // declared and later references resolve.
             this.Variable.Length = 2;
@@ -112,7 +112,7 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
     public override void CreateTokens(CompilerContext context)
     {
       // Emits only a source comment; a declaration produces no device instructions.
-      context.AddText("'DECLARE {0}{1} AS {2}", this.Variable.Name, this.Variable.IsArray ? (object) ("[" + this.Variable.Length.ToString() + "]") : (object) "", (object) this.Variable.Type);
+      context.AddText("'DECLARE {0}{1} AS {2}", this.Variable.Name, this.Variable.IsArray ? ("[" + this.Variable.Length.ToString() + "]") : "", this.Variable.Type);
     }
   }
 }

@@ -66,10 +66,10 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
         case "#define":
           // A define is resolved through the context, so only a marker comment is written to the
           // output.
-          context.AddText("'Pre-processor directive: {0}.", (object) this.Identifier);
+          context.AddText("'Pre-processor directive: {0}.", this.Identifier);
           break;
         case "option":
-          context.AddText("'Compiler directive: {0} {1}.", (object) this.Command.ToUpper(), (object) this.Option.ToUpper());
+          context.AddText("'Compiler directive: {0} {1}.", this.Command.ToUpper(), this.Option.ToUpper());
           break;
       }
     }

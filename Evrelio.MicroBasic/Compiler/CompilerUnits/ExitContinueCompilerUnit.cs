@@ -56,7 +56,7 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
     public override void CreateTokens(CompilerContext context)
     {
       AstNode parent = this.Parent;
-      ILoop loop = (ILoop) null;
+      ILoop loop = null;
       while (parent != null)
       {
         loop = parent as ILoop;
