@@ -151,14 +151,14 @@ namespace Evrelio.MicroBasic.Compiler
             var terminateCommand = new NonTerminal("Terminate", typeof(CompilerUnits.SingleCommandCompilerUnit));
 
             //if
-            var ifNonBlock = new NonTerminal("IF");
-            var ifBlockGotoOpt = new NonTerminal("Non-BlockIf", typeof(CompilerUnits.NonBlockIfCompilerUnit));
-            var gotoOption2 = new NonTerminal("Non-BlockElseOpt");
+            var ifStatement = new NonTerminal("IF");
+            var nonBlockIf = new NonTerminal("Non-BlockIf", typeof(CompilerUnits.NonBlockIfCompilerUnit));
+            var nonBlockElseOpt = new NonTerminal("Non-BlockElseOpt");
 
-            var ifNonBlockGoto = new NonTerminal("BlockIf", typeof(CompilerUnits.BlockIfCompilerUnit));
+            var blockIf = new NonTerminal("BlockIf", typeof(CompilerUnits.BlockIfCompilerUnit));
             var thenOption = new NonTerminal("ThenOp");
 
-            var ifNonBlockGotoChained = new NonTerminal("ElseIf", typeof(CompilerUnits.ElseIfCompilerUnit));
+            var elseIf = new NonTerminal("ElseIf", typeof(CompilerUnits.ElseIfCompilerUnit));
             var elseBlock = new NonTerminal("Else", typeof(CompilerUnits.ElseCompilerUnit));
 
             //For loop
@@ -221,7 +221,7 @@ namespace Evrelio.MicroBasic.Compiler
             statement.Rule = declaration
                 | nonBlockStatement
                 | label
-                | ifNonBlock
+                | ifStatement
                 | forLoop | newForLoop
                 | condLoop
                 | Empty;
@@ -385,34 +385,34 @@ namespace Evrelio.MicroBasic.Compiler
             #endregion
 
             #region 3.h.If
-            ifNonBlock.Rule = ifBlockGotoOpt | ifNonBlockGoto;
+            ifStatement.Rule = nonBlockIf | blockIf;
 
             // The single-line form takes one non-block statement after Then, plus an optional
             // single Else statement. Then is required here, while the block form may leave it out.
-            ifBlockGotoOpt.Rule = ToTerm("If") + expression + "Then"
-                                + nonBlockStatement + gotoOption2;
-            gotoOption2.Rule = ToTerm("Else") + nonBlockStatement | Empty;
+            nonBlockIf.Rule = ToTerm("If") + expression + "Then"
+                                + nonBlockStatement + nonBlockElseOpt;
+            nonBlockElseOpt.Rule = ToTerm("Else") + nonBlockStatement | Empty;
 
             // The block form is identified by the NewLine after the condition. Any ElseIf or Else
             // chain must come before "End If".
-            ifNonBlockGoto.Rule = ToTerm("If") + expression + thenOption
+            blockIf.Rule = ToTerm("If") + expression + thenOption
                                 + NewLine
                                 + statements
-                                + ifNonBlockGotoChained
+                                + elseIf
                                 + "End" + "If";
             thenOption.Rule = ToTerm("Then") | Empty;
             // Each ElseIf nests the rest of the chain inside itself, so the tree is right-leaning.
             // An Else block ends the chain.
-            ifNonBlockGotoChained.Rule = ToTerm("ElseIf") + expression + thenOption
+            elseIf.Rule = ToTerm("ElseIf") + expression + thenOption
                                 + NewLine
                                 + statements
-                                + ifNonBlockGotoChained
+                                + elseIf
                 | elseBlock
                 | Empty;
 
             elseBlock.Rule = ToTerm("Else") + NewLine + statements;
 
-            MarkTransient(ifNonBlock, thenOption);
+            MarkTransient(ifStatement, thenOption);
 
             #endregion
 
