@@ -106,7 +106,7 @@ namespace ConfigDefaultsReader
             retval["ATRIG"] = new List<int>() { 750 }; //Board alarm trigger time
             retval["ATGD"] = new List<int>() { 500 }; //Board alarm trigger duration
             retval["OVL"] = new List<int>() { 500 }; //Overvolt level
-            retval["UVL"] = new List<int>() { 100 }; // Undervolt level //RtRP from measured data during testing
+            retval["UVL"] = new List<int>() { DFUNDERVOLTLIMIT }; // Undervolt level //RtRP from measured data during testing
             retval["OTL"] = new List<int>() { 80 }; //Overtemp level
             retval["ATGA"] = new List<int>() { 0 };
             // The same constant of 100 is shared by MXPF, MXPR, ICAP, EPPR, CSRT, SSF and MPW, so

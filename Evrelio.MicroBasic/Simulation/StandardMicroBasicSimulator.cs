@@ -385,7 +385,7 @@ namespace Evrelio.MicroBasic.Simulation {
           break;
         case DeviceCommand.BOOL:
           // Normalizes any nonzero value to TRUE. For example, 5 becomes -1.
-          PushVar(PopVar() == 0 ? 0 : TRUE);
+          PushVar(PopVar() == 0 ? FALSE : TRUE);
           break;
         case DeviceCommand.SETCONF:
           // The value is on top, then the index, then the parameter number. The call is only
