@@ -192,8 +192,7 @@ namespace Evrelio.Controllers
 
                 byte[] data = new byte[bytesWaiting];
                 int bytesRead = currentTcpConnection.Client.Receive(data);
-                string strData = Encoding.ASCII.GetString(data, 0, bytesRead);
-                return strData;
+                return Encoding.ASCII.GetString(data, 0, bytesRead);
             }
 
             return "";

@@ -360,8 +360,7 @@ namespace Evrelio.MicroBasic.Simulation {
           Pointer = n;
           break;
         case DeviceCommand.RETURN:
-          n = PopCall();
-          Pointer = n;
+          Pointer = PopCall();
           break;
         case DeviceCommand.WAITTIME:
           delay = PopVar();

@@ -290,8 +290,7 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
       if (usage == CompilerVariableUsage.SetValue)
         this.EndValue.CreateTokens(context);
       context.AddToken( new ConstToken(context.GetVariableAddress(this.EndVariable)));
-      DeviceCommand deviceCommand = usage == CompilerVariableUsage.GetValue ? DeviceCommand.ILOAD : DeviceCommand.ISTORE;
-      context.AddToken(deviceCommand);
+      context.AddToken(usage == CompilerVariableUsage.GetValue ? DeviceCommand.ILOAD : DeviceCommand.ISTORE);
     }
 
     private void CreateStepTokens(CompilerContext context, CompilerVariableUsage usage)
@@ -309,8 +308,7 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
           context.AddToken( new ConstToken(1));
       }
       context.AddToken( new ConstToken(context.GetVariableAddress(this.StepVariable)));
-      DeviceCommand deviceCommand = usage == CompilerVariableUsage.GetValue ? DeviceCommand.ILOAD : DeviceCommand.ISTORE;
-      context.AddToken(deviceCommand);
+      context.AddToken(usage == CompilerVariableUsage.GetValue ? DeviceCommand.ILOAD : DeviceCommand.ISTORE);
     }
 
     private void CreateNewForTokens(CompilerContext context)

@@ -88,8 +88,7 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
                 }
                 else if (unit is ToBoolCompilerUnit)
                 {
-                    ToBoolCompilerUnit bb = unit as ToBoolCompilerUnit;
-                    bb.CreateTokens(context);
+                    unit.CreateTokens(context);
                     context.AddToken(DeviceCommand.PRINTBOOL);
                 }
                 else if (unit is VariableCompilerUnit && (unit as VariableCompilerUnit).Variable.Type == CompilerVariableType.Boolean)
