@@ -172,7 +172,7 @@ namespace Evrelio.MicroBasic
     #region Hints & Miscellaneous
     /// <summary>
     /// The lexer scheme must define lex state "normal" with syntax block "idents" holding a
-    /// reserved-word set named "reswords"; otherwise fileBlock stays null. Existing words are
+    /// reserved-word set named "reswords"; otherwise reswordBlock stays null. Existing words are
     /// replaced, and each item is added via ToString.
     /// </summary>
     public void SetReservedWords(System.Collections.IEnumerable list)
@@ -181,20 +181,20 @@ namespace Evrelio.MicroBasic
       ILexState lexState = MicroBasicParser.Scheme.States.FindLexState("normal");
       ILexSyntaxBlock sblock = lexState.SyntaxBlocks.FindSyntaxBlock("idents");
 
-      ILexReswordSet fileBlock = null;
+      ILexReswordSet reswordBlock = null;
       foreach (ILexReswordSet rwSet in sblock.ReswordSets)
       {
         if (rwSet.Name == "reswords")
         {
-          fileBlock = rwSet;
+          reswordBlock = rwSet;
           break;
         }
       }
 
-      fileBlock.Reswords.Clear();
+      reswordBlock.Reswords.Clear();
       foreach (object o in list)
       {
-        fileBlock.AddResword(o.ToString());
+        reswordBlock.AddResword(o.ToString());
       }
 
     }
