@@ -396,7 +396,7 @@ Partial Public Class Roborun
 
     End Sub
 
-    ' The SD card handlers below stand again, full, in Roborun.5.vb and above: these copies stay out of the build.
+    ' The SD card handlers below stand again, full, in Roborun.ScriptAndSdCard.vb and above: these copies stay out of the build.
 #If False Then
     Private Sub fileViewer_FileListRequest(ByVal sender As Object, ByVal e As TreeDesigner.RequestEventArgs) Handles fileViewer.FileListRequest
     End Sub
