@@ -397,10 +397,8 @@ Public Class RoboRunDevice
                 commandtype = commandtext.Substring(0, index)
                 commandarg = commandtext.Substring(index + 1)
             End If
-            ' 5 is the numeric value of DeviceEvents.DeviceCommand. worker_ProgressChanged casts
-            ' the percentage back to DeviceEvents, so this literal and the enum order must stay in
-            ' step.
-            worker.ReportProgress(5, New DeviceCommandEventArgs(commandtext, commandtype, commandarg))
+            ' worker_ProgressChanged casts the percentage back to DeviceEvents.
+            worker.ReportProgress(DeviceEvents.DeviceCommand, New DeviceCommandEventArgs(commandtext, commandtype, commandarg))
         Next
         If cnt < commands.Length Then
             CommandBuffer = commands(commands.Length - 1)
