@@ -303,7 +303,7 @@ Public Class RoboRunDevice
     Private _comPort As String = ""
     Private Function CheckAllPorts() As Boolean 'return false to stop
         worker.ReportProgress(DeviceEvents.DeviceCheckStart, New EventArgs)
-        'Possible partial fix for bug 13865, only check the current port if it is valid (not set)
+        'Only check the current port if it is valid (not set)
         If CurrentPort IsNot Nothing Then ' trying to detect the baud
             If Not Established Then
                 If Not SuspendDiscovery Then
