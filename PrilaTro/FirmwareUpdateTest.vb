@@ -595,13 +595,13 @@ Public Class FirmwareUpdateTest
         ' Maps the managed baud rate to the rate code given to SioBaud, e.g. 115200 gives 9. Rates
         ' not listed are passed through unchanged.
         Select Case devicePort.BaudRate
-            Case 2400 : Return 3
-            Case 4800 : Return 4
-            Case 9600 : Return 5
-            Case 19200 : Return 6
-            Case 38400 : Return 7
-            Case 57600 : Return 8
-            Case 115200 : Return 9
+            Case 2400 : Return WSC_Baud2400
+            Case 4800 : Return WSC_Baud4800
+            Case 9600 : Return WSC_Baud9600
+            Case 19200 : Return WSC_Baud19200
+            Case 38400 : Return WSC_Baud38400
+            Case 57600 : Return WSC_Baud57600
+            Case 115200 : Return WSC_Baud115200
             Case Else : Return devicePort.BaudRate
         End Select
     End Function
@@ -611,25 +611,25 @@ Public Class FirmwareUpdateTest
         Dim i As Integer
         Dim mMsg As New String(" "c, 120)
         Select Case ErrorCode
-            Case -1 : Return "Invalid COM port name"
-            Case -2 : Return "COM port already open"
-            Case -3 : Return "Cannot open COM port"
-            Case -4 : Return "Unable to allocate memory"
-            Case -5 : Return "Error in default parameters"
-            Case -10 : Return "Hardware not present"
-            Case -11 : Return "Unsupported byte size"
-            Case -12 : Return "Unsupported baud rate"
-            Case -100 : Return "No data"
-            Case -101 : Return "Parameter out of range"
-            Case -102 : Return "Evaluation version corrupted"
-            Case -104 : Return "Evaluation version expired or SioKeyCode not called"
-            Case -105 : Return "Cannot allocate memory for buffers"
-            Case -106 : Return "Cannot start thread"
-            Case -108 : Return "Bad key code"
+            Case IE_BADID : Return "Invalid COM port name"
+            Case IE_OPEN : Return "COM port already open"
+            Case IE_NOPEN : Return "Cannot open COM port"
+            Case IE_MEMORY : Return "Unable to allocate memory"
+            Case IE_DEFAULT : Return "Error in default parameters"
+            Case IE_HARDWARE : Return "Hardware not present"
+            Case IE_BYTESIZE : Return "Unsupported byte size"
+            Case IE_BAUDRATE : Return "Unsupported baud rate"
+            Case WSC_NO_DATA : Return "No data"
+            Case WSC_RANGE : Return "Parameter out of range"
+            Case WSC_ABORTED : Return "Evaluation version corrupted"
+            Case WSC_EXPIRED : Return "Evaluation version expired or SioKeyCode not called"
+            Case WSC_BUFFERS : Return "Cannot allocate memory for buffers"
+            Case WSC_THREAD : Return "Cannot start thread"
+            Case WSC_KEYCODE : Return "Bad key code"
             ' For -103 the text comes from SioWinError, which fills the 120-space buffer. The
             ' codes -107 and -9 to -6 fall through to the generic "Error code" text.
-            Case -103 : i = SioWinError(mMsg, 120) : Return mMsg
-            Case -107, -9, -8, -7, -6
+            Case WSC_WIN32ERR : i = SioWinError(mMsg, 120) : Return mMsg
+            Case WSC_TIMEOUT, -9, -8, -7, -6
         End Select
         Return "Error code " + Str(ErrorCode)
     End Function
@@ -677,7 +677,7 @@ Public Class FirmwareUpdateTest
             Dim hex0 As System.String
             Dim hex1 As System.String
             Dim hex2 As System.String
-            j = SioInfo(86) ' xsdkinfo_winversion
+            j = SioInfo(WSC_GET_VERSION) ' xsdkinfo_winversion
             ' Each step takes the low four bits as one hex digit, so 0x123 is logged as version
             ' 1.2.3.
             hex0 = Hex((15 And j))
@@ -692,13 +692,13 @@ Public Class FirmwareUpdateTest
             End If
             i = SioBaud(portnum, bCode)
             ReportLog(-1, port + " reset." + vbCrLf)
-            i = SioParms(portnum, 0, 0, 8)
+            i = SioParms(portnum, WSC_NoParity, WSC_OneStopBit, WSC_WordLength8)
             'this has to be done before acquireport is called.  in this
             'case it has already been done earlier in the application.
             i = xyAcquire(portnum, portnum)
             ' choose an alternative download directory, if desired
-            i = xySetString(portnum, 58, dir)
-            j = xyGetParameter(portnum, 12) 'xyinfo_winversion)          '# Read Version
+            i = xySetString(portnum, XY_SET_FILES_DIR, dir)
+            j = xyGetParameter(portnum, XY_GET_VERSION) 'xyinfo_winversion)          '# Read Version
             hex0 = Hex((15 And j))
             j = (j / 16)
             hex1 = Hex((15 And j))
@@ -745,7 +745,7 @@ Public Class FirmwareUpdateTest
                 If (i = 0) Then
                     Exit While
                 End If
-                result = xyGetParameter(portnum, 2) 'pktCount...
+                result = xyGetParameter(portnum, XY_GET_PACKET) 'pktCount...
                 ' The packet count is only allowed to rise, so the label and the bar never move
                 ' backwards.
                 If (result > status) Then

@@ -754,19 +754,19 @@ Public Class frmUpdateFirmware
     Private Function GetBaudNum() As Integer
         Select Case devicePort.BaudRate
             Case 2400
-                Return 3
+                Return wsc32.WSC_Baud2400
             Case 4800
-                Return 4
+                Return wsc32.WSC_Baud4800
             Case 9600
-                Return 5
+                Return wsc32.WSC_Baud9600
             Case 19200
-                Return 6
+                Return wsc32.WSC_Baud19200
             Case 38400
-                Return 7
+                Return wsc32.WSC_Baud38400
             Case 57600
-                Return 8
+                Return wsc32.WSC_Baud57600
             Case 115200
-                Return 9
+                Return wsc32.WSC_Baud115200
             Case Else
                 Return devicePort.BaudRate
         End Select
@@ -781,27 +781,27 @@ Public Class frmUpdateFirmware
     Public Function GetErrorText(ByVal ErrorCode As Integer) As String
         Dim errMac As New String(CChar(" "), 120)
         Select Case ErrorCode
-            Case -1 : Return ("Invalid COM port name")
-            Case -2 : Return ("COM port already open")
-            Case -3 : Return ("Cannot open COM port")
-            Case -4 : Return ("Unable to allocate memory")
-            Case -5 : Return ("Error in default parameters")
-            Case -10 : Return ("Hardware not present")
-            Case -11 : Return ("Unsupported byte size")
-            Case -12 : Return ("Unsupported baud rate")
-            Case -100 : Return ("No data")
-            Case -101 : Return ("Parameter out of range")
-            Case -102 : Return ("Evaluation version corrupted")
-            Case -104 : Return ("Evaluation version expired or SioKeyCode not called")
-            Case -105 : Return ("Cannot allocate memory for buffers")
-            Case -106 : Return ("Cannot start thread")
-            Case -108 : Return ("Bad key code")
-            Case -103
+            Case wsc32.IE_BADID : Return ("Invalid COM port name")
+            Case wsc32.IE_OPEN : Return ("COM port already open")
+            Case wsc32.IE_NOPEN : Return ("Cannot open COM port")
+            Case wsc32.IE_MEMORY : Return ("Unable to allocate memory")
+            Case wsc32.IE_DEFAULT : Return ("Error in default parameters")
+            Case wsc32.IE_HARDWARE : Return ("Hardware not present")
+            Case wsc32.IE_BYTESIZE : Return ("Unsupported byte size")
+            Case wsc32.IE_BAUDRATE : Return ("Unsupported baud rate")
+            Case wsc32.WSC_NO_DATA : Return ("No data")
+            Case wsc32.WSC_RANGE : Return ("Parameter out of range")
+            Case wsc32.WSC_ABORTED : Return ("Evaluation version corrupted")
+            Case wsc32.WSC_EXPIRED : Return ("Evaluation version expired or SioKeyCode not called")
+            Case wsc32.WSC_BUFFERS : Return ("Cannot allocate memory for buffers")
+            Case wsc32.WSC_THREAD : Return ("Cannot start thread")
+            Case wsc32.WSC_KEYCODE : Return ("Bad key code")
+            Case wsc32.WSC_WIN32ERR
                 Dim ret As Integer = wsc32.SioWinError(errMac, 120)
                 Return errMac
 
 
-            Case -107
+            Case wsc32.WSC_TIMEOUT
             Case -9
             Case -8
             Case -7
@@ -863,7 +863,7 @@ Public Class frmUpdateFirmware
                 Return FunctionState.Failed
             End If
             ReportLog(-1, vbCrLf)
-            Dim version As Integer = wsc32.SioInfo(80 + 6)
+            Dim version As Integer = wsc32.SioInfo(wsc32.WSC_GET_VERSION)
             Dim vL As String = Hex(15 And version)
             version = CInt(version / 16)
             Dim vM As String = Hex(15 And version)
@@ -878,12 +878,12 @@ Public Class frmUpdateFirmware
 
             res = wsc32.SioBaud(port, baudNum)
             ReportLog(-1, tempPortName & " reset." & vbCrLf)
-            res = wsc32.SioParms(port, 0, 0, 8)
+            res = wsc32.SioParms(port, wsc32.WSC_NoParity, wsc32.WSC_OneStopBit, wsc32.WSC_WordLength8)
 
             res = xym32.xyAcquire(port, port)
-            res = xym32.xySetString(port, 10 * 5 + 8, startPath) ' set path
+            res = xym32.xySetString(port, xym32.XY_SET_FILES_DIR, startPath) ' set path
 
-            version = xym32.xyGetParameter(port, 12)
+            version = xym32.xyGetParameter(port, xym32.XY_GET_VERSION)
             vL = Hex(15 And version)
             version = CInt(version / 16)
             vM = Hex(15 And version)
@@ -944,7 +944,7 @@ Public Class frmUpdateFirmware
                     res = wsc32.SioDone(port)
                     Return FunctionState.Succeeded
                 End If
-                Dim xymrc As Integer = xym32.xyGetParameter(port, 2)
+                Dim xymrc As Integer = xym32.xyGetParameter(port, xym32.XY_GET_PACKET)
                 ' The packet count only grows, and the UI is updated only when it changes.
                 If xymrc > t Then t = xymrc
                 If t <> p Then
