@@ -278,7 +278,7 @@ Public Class DiagnosticsControl
         ' CalAngle1000 holds the calibration angle in thousandths of a count. VB's "/" divides as
         ' Double, and assigning back to Integer rounds half to even, so 1500 becomes 2 and 2500
         ' also becomes 2. Mod keeps the sign, so with Dir = -1 the result can be negative.
-        Me.CalAngle = (Me.CalAngle1000 / 1000) Mod 512
+        Me.CalAngle = (Me.CalAngle1000 / 1000) Mod ARR_SIZE
         Me.SensAngle = snaValue
         ' Sums signed sensor movement until the net travel passes DIRLIMIT (128 counts) either
         ' way, then fixes Dir to +1 or -1. Going forward requires first seeing 256 and then 0;
@@ -318,7 +318,7 @@ Public Class DiagnosticsControl
             ' A sample counts only if the sensor stayed put or moved 1 or 2 counts in the chosen
             ' direction. Bigger jumps are not recorded, but PrevSensAngle still follows the sensor
             ' below.
-            If Me.SensAngle = (Me.PrevSensAngle + Me.Dir) Mod 512 Or Me.SensAngle = (Me.PrevSensAngle + 2 * Me.Dir) Mod 512 Or Me.SensAngle = Me.PrevSensAngle Then
+            If Me.SensAngle = (Me.PrevSensAngle + Me.Dir) Mod ARR_SIZE Or Me.SensAngle = (Me.PrevSensAngle + 2 * Me.Dir) Mod ARR_SIZE Or Me.SensAngle = Me.PrevSensAngle Then
                 ' Accumulates the error between calibration angle and sensor angle for each sensor
                 ' position. The wrap to +/-256 is applied to the running sum, not to each sample.
                 ' num keeps the sample count alongside it.

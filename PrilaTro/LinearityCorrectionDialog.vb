@@ -286,7 +286,7 @@ Public Class LinearityCorrectionDialog
                 If direction > DIRLIMIT Then
                     direction = 1
                     state = 2
-                ElseIf direction < -128 Then
+                ElseIf direction < -DIRLIMIT Then
                     direction = -1
                     state = 3
                 End If
