@@ -64,7 +64,7 @@ Public Class FirmwareUpdateTest
 #Region "Initial Load and UI events"
 
     'Load the used ports and initiate the controls.
-    Private Sub frmUpdateFirmware_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub FirmwareUpdateTest_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         lblProgress.Text = ""
         chkSteps = New CheckBox() {chk0, chk1, chk2, _
                                    chk3, chk4, chk5, _
@@ -882,7 +882,7 @@ Public Class FirmwareUpdateTest
         End Select
     End Function
 
-    Private Sub bkgwUpdateFirmware_DoWork(ByVal sender As Object, _
+    Private Sub worker_DoWork(ByVal sender As Object, _
        ByVal e As System.ComponentModel.DoWorkEventArgs) Handles worker.DoWork
         Me.IsRunning = True
         ' The order must match the Tuple built in btnProgram_Click: trials, waiting time, swap
@@ -930,7 +930,7 @@ Public Class FirmwareUpdateTest
 
 #End Region
 
-    Private Sub bkgwUpdateFirmware_ProgressChanged(ByVal sender As Object, _
+    Private Sub worker_ProgressChanged(ByVal sender As Object, _
        ByVal e As ProgressChangedEventArgs) Handles worker.ProgressChanged
         If TypeOf e.UserState Is Tuple(Of Integer, Integer) Then
             Dim parameters As Tuple(Of Integer, Integer) = e.UserState
@@ -976,7 +976,7 @@ Public Class FirmwareUpdateTest
     End Sub
 
     'Run after bakground worker has finished work.
-    Private Sub bkgwUpdateFirmware_RunWorkerCompleted(ByVal sender As Object, _
+    Private Sub worker_RunWorkerCompleted(ByVal sender As Object, _
        ByVal e As System.ComponentModel.RunWorkerCompletedEventArgs) _
        Handles worker.RunWorkerCompleted
         EnableControls(True)

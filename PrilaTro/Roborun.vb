@@ -514,7 +514,7 @@ Partial Public Class Roborun
     Private prevTab As TabPage = Nothing
     Private lstOutData As List(Of TextBox)
 
-    Private Sub Form1_Load(sender As Object, e As EventArgs) Handles MyBase.Load
+    Private Sub Roborun_Load(sender As Object, e As EventArgs) Handles MyBase.Load
         Me.Text = My.Application.Info.ProductName
         lblApplicationTitle.Text = My.Application.Info.Title
         lblRevision.Text = CStr(VersionInfo.GetVersionString())
@@ -587,7 +587,7 @@ Partial Public Class Roborun
         tabMain.Height = ClientSize.Height - tabMain.Top - stripStatus.Height
     End Sub
 
-    Private Sub Form1_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
+    Private Sub Roborun_FormClosed(sender As Object, e As FormClosedEventArgs) Handles MyBase.FormClosed
         ' Set first so the rest of the form can tell that shutdown has begun.
         isFormClosed = True
         SaveSettings()

@@ -1095,7 +1095,7 @@ Public Class frmUpdateFirmware
     ''' The file is checked before any port is opened, so a bad file fails before the device is
     ''' touched.
     ''' </summary>
-    Private Sub bkgwUpdateFirmware_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles worker.DoWork
+    Private Sub worker_DoWork(ByVal sender As Object, ByVal e As System.ComponentModel.DoWorkEventArgs) Handles worker.DoWork
 
         IsRunning = True
 
@@ -1143,7 +1143,7 @@ Public Class frmUpdateFirmware
 
     End Sub
 
-    Private Sub bkgwUpdateFirmware_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles worker.ProgressChanged
+    Private Sub worker_ProgressChanged(ByVal sender As Object, ByVal e As System.ComponentModel.ProgressChangedEventArgs) Handles worker.ProgressChanged
 
         ' Values outside 0 to 100, such as the -1 used for log-only reports, leave the bar
         ' unchanged.
@@ -1180,7 +1180,7 @@ Public Class frmUpdateFirmware
 
     End Sub
 
-    Private Sub bkgwUpdateFirmware_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles worker.RunWorkerCompleted
+    Private Sub worker_RunWorkerCompleted(ByVal sender As Object, ByVal e As RunWorkerCompletedEventArgs) Handles worker.RunWorkerCompleted
 
         EnableControls(True)
         ' False keeps the ticks and the log for review and only greys the boxes out.
