@@ -69,10 +69,10 @@ Partial Public Class Roborun
 	Private Sub LogoBox_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles LogoBox.Click
 
 		' The cast assumes Click was raised by the mouse.
-		Dim me1 = CType(e, System.Windows.Forms.MouseEventArgs)
+		Dim mouseArgs = CType(e, System.Windows.Forms.MouseEventArgs)
 		' Right-click opens the admin license dialog. Left clicks count toward the hidden
 		' calibration entry.
-		If me1.Button = Windows.Forms.MouseButtons.Right Then
+		If mouseArgs.Button = Windows.Forms.MouseButtons.Right Then
 			logoNumClicks = 0
 			Dim field = New RoboLicense.LicenseDialog(RoboLicense.AppFeatures.AdminAccess)
 			field.ShowDialog(Me)
@@ -317,10 +317,10 @@ Partial Public Class Roborun
 	End Function
 
 	Private Sub btnUpdateFirmwareUSB_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnUpdateFirmwareUSB.Click
-		Dim oAssy As New IO.FileInfo(Application.ExecutablePath)
+		Dim applicationFile As New IO.FileInfo(Application.ExecutablePath)
 		' %ApplicationPath% in the setting is replaced with the folder of the running
 		' executable.
-		Dim dfuLoaderPath = My.Settings.DFULoaderPath.Replace("%ApplicationPath%", oAssy.DirectoryName)
+		Dim dfuLoaderPath = My.Settings.DFULoaderPath.Replace("%ApplicationPath%", applicationFile.DirectoryName)
 		If Not File.Exists(dfuLoaderPath) Then
 			MsgBox("The DFULoader utility not found:" + vbCrLf + dfuLoaderPath)
 			Return
@@ -763,7 +763,7 @@ Partial Public Class Roborun
 
 		' Get the aliases for this board number
 		Dim boardStart As String = ControlBoardType & "/"
-		Dim oflow As String = ""
+		Dim commandType As String = ""
 		Dim key As String = ""
 		' The tree is walked under lkLoadAliases with layout, paint and update suspended. All
 		' three are resumed before the lock is released.
@@ -772,23 +772,23 @@ Partial Public Class Roborun
 			treeControlBoard.SuspendPaint()
 			treeControlBoard.SuspendUpdate()
 			For Each n As LidorSystems.IntegralUI.Lists.TreeNode In treeControlBoard.Nodes
-				oflow = String.Empty
+				commandType = String.Empty
 				' Top-level nodes are matched by trimmed, lower-cased text; other nodes are
 				' skipped.
 				Select Case n.Text.Trim().ToLower()
 					Case "digital inputs"
-						oflow = "DIn"
+						commandType = "DIn"
 					Case "digital outputs"
-						oflow = "DOut"
+						commandType = "DOut"
 					Case "analog inputs"
-						oflow = "AIn"
+						commandType = "AIn"
 					Case "pulse inputs"
-						oflow = "PIn"
+						commandType = "PIn"
 				End Select
-				If Not oflow = String.Empty Then ' Generate settings for each item
+				If Not commandType = String.Empty Then ' Generate settings for each item
 					For i As Integer = 1 To n.Nodes.Count()
 						' Keys are 1-based: the second analog input of board B is "B/AIn2".
-						key = boardStart & oflow & i.ToString()
+						key = boardStart & commandType & i.ToString()
 						boardAliases(key) = GetNodeStringValue(n.Nodes(i - 1))
 						' With markUnchanged, each read node has its changed flag cleared.
 						If markUnchanged Then
