@@ -608,7 +608,6 @@ Public Class FirmwareUpdateTest
 
     'Get the error code and return its description.
     Function GetErrorText(ByVal ErrorCode As Integer) As String
-        Dim i As Integer
         Dim mMsg As New String(" "c, 120)
         Select Case ErrorCode
             Case IE_BADID : Return "Invalid COM port name"
@@ -628,7 +627,7 @@ Public Class FirmwareUpdateTest
             Case WSC_KEYCODE : Return "Bad key code"
             ' For -103 the text comes from SioWinError, which fills the 120-space buffer. The
             ' codes -107 and -9 to -6 fall through to the generic "Error code" text.
-            Case WSC_WIN32ERR : i = SioWinError(mMsg, 120) : Return mMsg
+            Case WSC_WIN32ERR : SioWinError(mMsg, 120) : Return mMsg
             Case WSC_TIMEOUT, -9, -8, -7, -6
         End Select
         Return "Error code " + Str(ErrorCode)

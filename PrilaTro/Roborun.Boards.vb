@@ -141,9 +141,7 @@ Partial Public Class Roborun
         ' An unknown board loads an empty stream to clear the tree. Every button disabled above
         ' stays disabled, and controlBoardConfig remains a fresh TreeConfig.
         If ControlBoardType = DeviceHelper.UnknownBoard Then
-            Dim s$ = ""
-            Dim m As New MemoryStream(Encoding.UTF8.GetBytes(s))
-            TreeHelper.LoadTree(treeControlBoard, m)
+            TreeHelper.LoadTree(treeControlBoard, New MemoryStream(Encoding.UTF8.GetBytes("")))
             Return
         End If
 
@@ -203,9 +201,7 @@ Partial Public Class Roborun
             EnableSlider3(False, -1000, 1000)
 
             loadSdTab = False
-            Dim s$ = ""
-            Dim m As New MemoryStream(Encoding.UTF8.GetBytes(s))
-            TreeHelper.LoadTree(treePowerBoard, m)
+            TreeHelper.LoadTree(treePowerBoard, New MemoryStream(Encoding.UTF8.GetBytes("")))
         Else
             rightTreeListener = New TreeCommandListener
 

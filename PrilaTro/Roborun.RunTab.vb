@@ -477,24 +477,21 @@ Partial Public Class Roborun
 		If chkDigitalInputs.Checked Then
 			splitArgs = TreeHelper.SplitIntegerArgs(device.PopLastCommandAndClear("D"), splitString)
 			If splitArgs.Count > 0 AndAlso splitArgs(0).HasValue Then
-				Dim dib = splitArgs(0).Value
-				lstDigitalInputs.Value = dib
+				lstDigitalInputs.Value = splitArgs(0).Value
 			End If
 		End If
 
 		If chkDigitalOutputs.Checked Then
 			splitArgs = TreeHelper.SplitIntegerArgs(device.PopLastCommandAndClear("DO"), splitString)
 			If splitArgs.Count > 0 AndAlso splitArgs(0).HasValue Then
-				Dim dob = splitArgs(0).Value
-				lstDigitalOutputs.Value = dob
+				lstDigitalOutputs.Value = splitArgs(0).Value
 			End If
 		End If
 
 		If chkStatus.Checked Then
 			splitArgs = TreeHelper.SplitIntegerArgs(device.PopLastCommandAndClear("FS"), splitString)
 			If splitArgs.Count > 0 AndAlso splitArgs(0).HasValue Then
-				Dim fsb = splitArgs(0).Value
-				lstStatus.Value = fsb
+				lstStatus.Value = splitArgs(0).Value
 			End If
 		End If
 
@@ -518,8 +515,7 @@ Partial Public Class Roborun
 		If chkFault.Checked Then
 			splitArgs = TreeHelper.SplitIntegerArgs(device.PopLastCommandAndClear("FF"), splitString)
 			If splitArgs.Count > 0 AndAlso splitArgs(0).HasValue Then
-				Dim ffb = splitArgs(0).Value
-				lstFault.Value = ffb
+				lstFault.Value = splitArgs(0).Value
 			End If
 		End If
 

@@ -797,7 +797,7 @@ Public Class frmUpdateFirmware
             Case wsc32.WSC_THREAD : Return ("Cannot start thread")
             Case wsc32.WSC_KEYCODE : Return ("Bad key code")
             Case wsc32.WSC_WIN32ERR
-                Dim ret As Integer = wsc32.SioWinError(errMac, 120)
+                wsc32.SioWinError(errMac, 120)
                 Return errMac
 
 
