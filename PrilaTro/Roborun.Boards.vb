@@ -698,13 +698,13 @@ Partial Public Class Roborun
     ''' <remarks></remarks>
     Private Function HandleLeftTreeCommands(ByVal e As DeviceCommandEventArgs) As Boolean
 
-        Return DirectCast(leftTreeListener, CommandListener).ProcessCommand(e.Data, False)
+        Return leftTreeListener.ProcessCommand(e.Data, False)
 
     End Function
 
     Private Function HandleRightTreeCommands(ByVal e As DeviceCommandEventArgs) As Boolean
 
-        Return DirectCast(rightTreeListener, CommandListener).ProcessCommand(e.Data, False)
+        Return rightTreeListener.ProcessCommand(e.Data, False)
 
     End Function
 
