@@ -127,7 +127,7 @@ Module wsc32
     Declare Function SioDCD Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
     Declare Function SioDone Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
     Declare Function SioDSR Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
-    Declare Function SioDTR Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Char_Renamed As Integer) As Integer
+    Declare Function SioDTR Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Cmd As Integer) As Integer
     Declare Function SioEvent Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Mask As Integer) As Integer
     Declare Function SioEventChar Lib "WSC32.DLL" (ByVal Port As Integer, ByVal EvtChar As Integer, ByVal Timeout As Integer) As Integer
     Declare Function SioEventWait Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Mask As Integer, ByVal Timeout As Integer) As Integer
@@ -143,12 +143,12 @@ Module wsc32
     Declare Function SioKeyCode Lib "WSC32.DLL" (ByVal KeyCode As Integer) As Integer
     Declare Function SioMessage Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Handle As Integer, ByVal MsgCode As Integer, ByVal Mask As Integer) As Integer
     Declare Function SioParms Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Code1 As Integer, ByVal Code2 As Integer, ByVal Code3 As Integer) As Integer
-    Declare Function SioPutc Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Char_Renamed As Integer) As Integer
+    Declare Function SioPutc Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Character As Integer) As Integer
     Declare Function SioPuts Lib "WSC32.DLL" (ByVal Port As Integer, ByRef Buffer As String, ByVal Size As Integer) As Integer
     Declare Function SioRead Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Reg As Integer) As Integer
     Declare Function SioReset Lib "WSC32.DLL" (ByVal Port As Integer, ByVal RxQueSize As Integer, ByVal TxQueSize As Integer) As Integer
     Declare Function SioRI Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
-    Declare Function SioRTS Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Char_Renamed As Integer) As Integer
+    Declare Function SioRTS Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Cmd As Integer) As Integer
     Declare Function SioRxClear Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
     Declare Function SioRxQue Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
     Declare Function SioSetInteger Lib "WSC32.DLL" (ByVal Port As Integer, ByVal ParmName As Integer, ByVal ParmValue As Integer) As Integer
@@ -159,7 +159,7 @@ Module wsc32
     Declare Function SioTimer Lib "WSC32.DLL" () As Integer
     Declare Function SioTxClear Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
     Declare Function SioTxQue Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
-    Declare Function SioUnGetc Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Char_Renamed As Integer) As Integer
+    Declare Function SioUnGetc Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Character As Integer) As Integer
     Declare Function SioWinError Lib "WSC32.DLL" (ByRef Buffer As String, ByVal Size As Integer) As Integer
     Declare Function SioByteToShort Lib "WSC32.DLL" (ByRef Buffer As String) As Integer
     Declare Function SioShortToByte Lib "WSC32.DLL" (ByRef Buffer As String) As Integer
