@@ -303,7 +303,7 @@ Public Class RoboRunDevice
     Private _comPort As String = ""
     Private Function CheckAllPorts() As Boolean 'return false to stop
         worker.ReportProgress(DeviceEvents.DeviceCheckStart, New EventArgs)
-        'Possible partial fix for bug 13865, only check the current port if it is valid (not set)
+        'Only check the current port if it is valid (not set)
         If CurrentPort IsNot Nothing Then ' trying to detect the baud
             If Not Established Then
                 If Not SuspendDiscovery Then
@@ -397,10 +397,8 @@ Public Class RoboRunDevice
                 commandtype = commandtext.Substring(0, index)
                 commandarg = commandtext.Substring(index + 1)
             End If
-            ' 5 is the numeric value of DeviceEvents.DeviceCommand. worker_ProgressChanged casts
-            ' the percentage back to DeviceEvents, so this literal and the enum order must stay in
-            ' step.
-            worker.ReportProgress(5, New DeviceCommandEventArgs(commandtext, commandtype, commandarg))
+            ' worker_ProgressChanged casts the percentage back to DeviceEvents.
+            worker.ReportProgress(DeviceEvents.DeviceCommand, New DeviceCommandEventArgs(commandtext, commandtype, commandarg))
         Next
         If cnt < commands.Length Then
             CommandBuffer = commands(commands.Length - 1)
