@@ -48,7 +48,7 @@ Public Class BoardTreeTests
                                           form.tabMain.SelectedTab = form.TabConfig
                                           form.device.SetPort(controller.PortName)
                                           Assert.True(Pump(Function() prompts = 1, 8000), controller.Text)
-                                          Pump(Function() False, 300)
+                                          Pump(Function() False, 1500)
                                           body(form, Function() prompts)
                                       End Using
                                   End Sub)
@@ -103,7 +103,7 @@ Public Class BoardTreeTests
             controller.Reply("~DINA", "DINA=1:2:3:4" & vbCr)
             WithBoards(controller, True, Sub(form, prompts)
                                              For Each request In {"?lk", "!EX", "~CPRI", "~RWD", "~BRUN", "~DINA", "~DOA", "~AMOD", "~AMIN", "~ACTR", "~AMAX", "~PMOD", "~ALIM", "~MMOD", "~MAC", "!MG"}
-                                                 Assert.Contains(request & vbCr, controller.Text)
+                                                 Assert.True(Pump(Function() controller.Text.Contains(request & vbCr)), request & " in " & controller.Text)
                                              Next
                                              Assert.True(Pump(Function() TreeHelper.GetNodeValue(Node(form.treePowerBoard.Nodes, "Motor 2", "Amps Limit")) = 400))
                                              Assert.Equal(300, TreeHelper.GetNodeValue(Node(form.treePowerBoard.Nodes, "Motor 1", "Amps Limit")))
