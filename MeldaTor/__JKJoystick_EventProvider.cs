@@ -335,6 +335,34 @@ namespace MeldaTor
 
 		public void Dispose()
 		{
+			bool lockTaken = false;
+			try
+			{
+				Monitor.Enter(this, ref lockTaken);
+				if (m_ConnectionPoint != null)
+				{
+					try
+					{
+						for (int i = 0; i < m_aEventSinkHelpers.Count; i++)
+						{
+							m_ConnectionPoint.Unadvise(((__JKJoystick_SinkHelper)m_aEventSinkHelpers[i]).m_dwCookie);
+						}
+					}
+					finally
+					{
+						Marshal.ReleaseComObject(m_ConnectionPoint);
+						m_ConnectionPoint = null;
+						m_aEventSinkHelpers = null;
+					}
+				}
+			}
+			finally
+			{
+				if (lockTaken)
+				{
+					Monitor.Exit(this);
+				}
+			}
 			GC.SuppressFinalize(this);
 		}
 	}
