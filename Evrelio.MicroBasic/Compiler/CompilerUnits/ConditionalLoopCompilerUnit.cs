@@ -99,16 +99,16 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
 
         public override void CreateTokens(CompilerContext context)
         {
-            // New labels are made on every call. ContinueLabel sits at the loop top, before any
-            // test.
+            // New labels are made on every call. ContinueLabel always sits right before the
+            // condition test.
             ContinueLabel = context.CreateLabel(this);
             ExitLabel = context.CreateLabel(this);
 
-            context.AddToken(new LabelToken(ContinueLabel));
             // Test at the top: Until leaves when the condition is true and While leaves when it is
             // false. The body ends with an unconditional jump back to the top.
             if (IsConditionFirst)
             {
+                context.AddToken(new LabelToken(ContinueLabel));
                 Condition.CreateTokens(context);
                 if (IsUntil)
                     context.AddToken(new GotoToken(Span, ExitLabel, DeviceCommand.JUMPIFTRUE));
@@ -121,12 +121,15 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
             {
                 // Test at the end: the body always runs at least once. While loops back on true
                 // and Until loops back on false. Otherwise control falls through to the exit.
+                string bodyLabel = context.CreateLabel(this);
+                context.AddToken(new LabelToken(bodyLabel));
                 Statements.CreateTokens(context);
+                context.AddToken(new LabelToken(ContinueLabel));
                 Condition.CreateTokens(context);
                 if (IsUntil)
-                    context.AddToken(new GotoToken(Span, ContinueLabel, DeviceCommand.JUMPIFFALSE));
+                    context.AddToken(new GotoToken(Span, bodyLabel, DeviceCommand.JUMPIFFALSE));
                 else
-                    context.AddToken(new GotoToken(Span, ContinueLabel, DeviceCommand.JUMPIFTRUE));
+                    context.AddToken(new GotoToken(Span, bodyLabel, DeviceCommand.JUMPIFTRUE));
             }
             // ExitLabel is placed in both forms so that every jump to it resolves.
             context.AddToken(new LabelToken(ExitLabel));

@@ -27,9 +27,9 @@ namespace PrilaTro.Parts.Tests.MicroBasic
         }
 
         [Fact]
-        public void ExitLeavesTheNamedLoopThroughAnInnerLoop()
+        public void ExitLeavesTheNamedLoopThroughAnInnerLoopAndContinueGoesToItsTest()
         {
-            Assert.Equal("4 3", Printed(
+            Assert.Equal("4 3 2", Printed(
                 "Dim i As Integer",
                 "Dim n As Integer",
                 "For i = 1 To 10",
@@ -42,7 +42,12 @@ namespace PrilaTro.Parts.Tests.MicroBasic
                 "    n++",
                 "    If n >= 3 Then Exit Do",
                 "Loop",
-                "Print(i, \" \", n)"));
+                "Dim k As Integer",
+                "Do",
+                "    k++",
+                "    If k = 2 Then Continue Do",
+                "Loop While k < 2",
+                "Print(i, \" \", n, \" \", k)"));
         }
 
         [Fact]
