@@ -179,7 +179,7 @@ namespace Evrelio.MicroBasic.Compiler.CompilerUnits
         public override int ComputeValue(CompilerContext context)
         {
             //Named constants
-            if (CompilerHelper.IsNamedConstant(this.Variable.Name))
+            if (CompilerHelper.IsNamedConstant(this.Variable.Name) && !context.Directives.ContainsKey(Variable.Name))
             {
                 context.AddComment("Named constant: {0}", Variable.Name);
                 return CompilerHelper.GetConstantValue(Variable.Name);
