@@ -32,7 +32,13 @@ namespace Evrelio.MicroBasic.Simulation {
     public void WriteText(Color color, string format, params object[] args) {
       // Invoke marshals the call to the UI thread and blocks the interpreter until the text is
       // written.
-      Invoke(new WriteTextDelegate(WriteTextMethod), new object[] { color, format, args });
+      if (Disposing || IsDisposed) return;
+      try {
+        Invoke(new WriteTextDelegate(WriteTextMethod), new object[] { color, format, args });
+      }
+      catch (ObjectDisposedException) {
+        // The form was closed while the text was being sent; there is nowhere to write it.
+      }
     }
 
     public void Write(string format, params object[] args) {
