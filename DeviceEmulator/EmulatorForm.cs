@@ -411,7 +411,7 @@ namespace RenriRel.DeviceEmulator
                 SendCommand(e.Data);
 
                 Thread.Sleep(10);
-                foreach (string l in Directory.GetFiles(path))
+                foreach (string l in Directory.Exists(path) ? Directory.GetFiles(path) : new string[0])
                 {
                     SendCommand(Path.GetFileName(l));
                     Thread.Sleep(10);
