@@ -196,7 +196,7 @@ namespace RenriRel.DeviceEmulator
             // ReadExisting returns only what is buffered now, so a command can arrive split across
             // several calls. This handler runs on the reader thread, not the UI thread, and so do
             // all events raised from it.
-            string Data = this.CurrentPort.ReadExisting();
+            string Data = ((SerialPort)sender).ReadExisting();
 
             // The discovery request is stripped before the text is passed on, so it never reaches
             // DataReceived or the command buffer. This only happens when the whole request arrives
@@ -236,7 +236,7 @@ namespace RenriRel.DeviceEmulator
                     if (command.EndsWith("\r"))
                     {
                         command = "";
-                        endingLen = commands.Length;
+                        endingLen = commands.Length - 1;
                     }
                     else
                         command = commands[commands.Length - 1];
