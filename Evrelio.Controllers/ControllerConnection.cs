@@ -121,9 +121,19 @@ namespace Evrelio.Controllers
                 // A cancelled attempt throws; the TcpClient is not kept, so IsOpen stays false.
                 if (waitResult != 0)
                 {
-                    // A connect that completed with an error still returns 0 here, because
-                    // EndConnect is never called.
+                    // A connect that completed with an error still returns 0 here; EndConnect
+                    // below reports that error.
                     throw new Exception("Failed to connect.");
+                }
+
+                try
+                {
+                    tmpClient.EndConnect(connectResult);
+                }
+                catch
+                {
+                    tmpClient.Close();
+                    throw;
                 }
 
                 currentTcpConnection = tmpClient;

@@ -50,9 +50,17 @@ namespace PrilaTro.Parts.Tests.Controllers
         }
 
         [Fact]
-        public void TcpNameWithoutPortThrows()
+        public void TcpNameWithoutPortOrWithAPortNoOneListensOnThrows()
         {
             var connection = new ControllerConnection("tcp:127.0.0.1");
+            Assert.ThrowsAny<Exception>(() => connection.Open(new BackgroundWorker()));
+            Assert.False(connection.IsOpen);
+
+            var listener = new TcpListener(IPAddress.Loopback, 0);
+            listener.Start();
+            int port = ((IPEndPoint)listener.LocalEndpoint).Port;
+            listener.Stop();
+            connection = new ControllerConnection("tcp:127.0.0.1:" + port);
             Assert.ThrowsAny<Exception>(() => connection.Open(new BackgroundWorker()));
             Assert.False(connection.IsOpen);
         }
