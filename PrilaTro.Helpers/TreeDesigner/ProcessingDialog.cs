@@ -141,6 +141,7 @@ namespace PrilaTro.TreeDesigner
 				// would throw.
 				if (e.ProgressPercentage >= 0 && !(e.ProgressPercentage > 100))
 				{
+					barProgress.Maximum = 100;
 					barProgress.Value = e.ProgressPercentage;
 					lblPercent.Text = string.Format("{0}%", e.ProgressPercentage);
 				}
@@ -156,7 +157,10 @@ namespace PrilaTro.TreeDesigner
 				if (message.HasAny(ProcessingInfoElements.Details))
 					lblDetails.Text = message.Details;
 				if (message.HasAny(ProcessingInfoElements.Percent))
+				{
+					barProgress.Maximum = 100;
 					barProgress.Value = message.Percent;
+				}
 				if (message.HasAll(ProcessingInfoElements.CurrentItem, ProcessingInfoElements.TotalItems))
 				{
 					barProgress.SuspendLayout();
