@@ -107,16 +107,22 @@ namespace PrilaTro.TreeHelpers.Controls
 			get { return ControlVisibility.Selected; }
 		}
 
+		private string _shownText = null;
+
 		protected void SetText(NodeFloatTextBoxConfig config, float value)
 		{
 			if (string.IsNullOrEmpty(config.NumberFormat))
 				Text = value.ToString();
 			else
 				Text = value.ToString(config.NumberFormat);
+			_shownText = Text;
 		}
 
 		public virtual void UpdateValue()
 		{
+			// Text still showing the stored value unedited keeps the stored value at full precision.
+			if (_controlValue.HasValue && Text == _shownText)
+				return;
 			double value = 0;
 			if (double.TryParse(Text, out value))
 			{
