@@ -143,7 +143,7 @@ namespace PrilaTro.TreeHelpers.Controls
             {
                 // The cast truncates toward zero, so digits finer than the multiplier allows are
                 // dropped. For example, 1.2345 × 1000 gives 1234.
-                int newValue = (int)(Configuration.UserMultiplier * value);
+                int newValue = (int)double.Parse((Configuration.UserMultiplier * value).ToString("G15"));
                 if (!_controlValue.HasValue || (_controlValue.Value != newValue))
                     HasChanged = true;
                 ControlValue = newValue;

@@ -107,6 +107,13 @@ namespace PrilaTro.Parts.Tests.TreeHelpers
             Assert.Equal(18, all.Count);
             Assert.Contains("^CPRI 1 0", all.Cast<string>());
             Assert.Contains("^AMAX 1 4750", all.Cast<string>());
+
+            // A value from the controller, shown as 0.29 with a multiplier of 100, reads back unchanged.
+            TreeNode watchdog = Find(tree, "General", "Serial Watchdog (ms)");
+            ((INodeControl)watchdog.Control).Configuration.UserMultiplier = 100;
+            TreeHelper.SetNodeValue(watchdog, 29, false);
+            Assert.Equal(29, TreeHelper.GetNodeValue(watchdog));
+            Assert.Empty(TreeHelper.GetSetCommands(tree, true, true));
         }
 
         [Fact]
