@@ -182,7 +182,7 @@ namespace PrilaTro.TreeHelpers
             if (config is NodeFloatTextBoxConfig)
             {
                 NodeFloatTextBoxConfig c = config as NodeFloatTextBoxConfig;
-                this._defaultValue = c._defaultValue;
+                this.DefaultValue  = c._defaultValue;
                 this._numberFormat = c._numberFormat;
                 this._minValue     = c._minValue;
                 this._maxValue     = c._maxValue;
