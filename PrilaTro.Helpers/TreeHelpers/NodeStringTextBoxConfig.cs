@@ -108,7 +108,8 @@ namespace PrilaTro.TreeHelpers
                 // The cast throws InvalidCastException if base.CopyTo returns anything other than
                 // a NodeStringTextBoxConfig.
                 NodeStringTextBoxConfig destination = (NodeStringTextBoxConfig)base.CopyTo(dest);
-                // Beyond the base fields, only the maximum length is copied here.
+                // Beyond the base fields, the default value and the maximum length are copied here.
+                destination._defaultValue = _defaultValue;
                 destination._maxLength = _maxLength;
                 return destination;
             }
