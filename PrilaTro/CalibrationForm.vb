@@ -373,7 +373,7 @@ Public Class CalibrationForm
             voltsPercentage = 1
         End If
         ' This check uses the 100-sample average, not individual readings.
-        If aiPercentage < 4.0 Then
+        If aiPercentage < 4000 Then
             If MsgBoxResult.Yes <> ShowMessage("Analog input is less than 4.0." & vbNewLine & "Continue anyway?", vbYesNo Or vbCritical Or vbQuestion Or vbSystemModal) Then
                 worker.CancelAsync()
                 CheckCancellation(worker, e)
