@@ -212,7 +212,7 @@ Public Class RoboRunDevice
                 ' command.
                 Dim node = StoreCommand(args)
                 RaiseEvent DeviceCommand(Me, args)
-                If args.RemoveFromCache Then
+                If args.RemoveFromCache AndAlso node IsNot Nothing Then
                     node.List.Remove(node)
                 End If
         End Select
