@@ -163,6 +163,11 @@ Partial Public Class LedView
                 starty += ledsize + Me.VerticalSpacing 'gap
             End If
         Next
+
+        fmt.Dispose()
+        textBrush.Dispose()
+        onImage.Dispose()
+        offImage.Dispose()
     End Sub
 
     Public Sub SetCaptions(ByVal captions As Specialized.StringCollection)
