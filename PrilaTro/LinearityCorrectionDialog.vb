@@ -143,7 +143,7 @@ Public Class LinearityCorrectionDialog
         Device.SendCommand("^" & command & " " & index & " " & value)
 
         ' Wait for positive acknowledgement
-        For index = 1 To 50
+        For attempts As Integer = 1 To 50
             Dim str As String = Device.PopLastCommandAndClear(RoboRunDevice.PlusMinusResponse)
 
             If str = "+" Then
@@ -303,7 +303,7 @@ Public Class LinearityCorrectionDialog
                     ' Zeroing the calculated angle here makes both angles start at 0. Setting
                     ' prevSensAngle to the slot just before 0 lets the state-4 test below accept
                     ' position 0.
-                    prevSensAngle = ARR_SIZE - 1
+                    prevSensAngle = (ARR_SIZE - direction) Mod ARR_SIZE
                     state = 4
                 End If
             End If
@@ -312,15 +312,16 @@ Public Class LinearityCorrectionDialog
                 ' detected direction; bigger jumps are not accumulated. With direction 1 and
                 ' prevSensAngle 511, (511 + 1) Mod 512 = 0, so the sample at 0 is accepted on the
                 ' same pass that entered state 4.
-                If (SensAngle = (prevSensAngle + direction) Mod ARR_SIZE Or SensAngle = (prevSensAngle + 2 * direction) Mod ARR_SIZE) Or SensAngle = prevSensAngle Then
+                If (SensAngle = (prevSensAngle + direction + ARR_SIZE) Mod ARR_SIZE Or SensAngle = (prevSensAngle + 2 * direction + ARR_SIZE) Mod ARR_SIZE) Or SensAngle = prevSensAngle Then
                     ' arr holds the sum of the wrapped deviations and num the sample count, so
                     ' arr/num is the average deviation at this sensor position.
-                    arr(SensAngle) += CalAngle - SensAngle
-                    If arr(SensAngle) > 256 Then
-                        arr(SensAngle) -= ARR_SIZE
-                    ElseIf arr(SensAngle) < -256 Then
-                        arr(SensAngle) += ARR_SIZE
+                    Dim dev As Integer = CalAngle - SensAngle
+                    If dev > 256 Then
+                        dev -= ARR_SIZE
+                    ElseIf dev < -256 Then
+                        dev += ARR_SIZE
                     End If
+                    arr(SensAngle) += dev
                     num(SensAngle) += 1
                     If Not sampled(SensAngle) Then
                         count += 1
@@ -334,10 +335,10 @@ Public Class LinearityCorrectionDialog
                     End If
                 End If
             End If
-            prevSensAngle = SensAngle
             Thread.Sleep(1)
             Print(GetValue("P", Ch), vbTab, state, vbTab, direction, vbTab, count, vbTab, _
                   prevSensAngle, vbTab, SensAngle, vbTab, CalAngle, vbTab, sampled(SensAngle), vbTab, arr(SensAngle), vbTab, num(SensAngle), vbCrLf)
+            prevSensAngle = SensAngle
             If state = 5 Then
                 Exit Sub
             End If
@@ -390,11 +391,11 @@ Public Class LinearityCorrectionDialog
             If sampled(index) = False Then
                 num(index) = 1
                 If index = 0 Then
-                    arr(0) = (arr(1) / num(1))
+                    arr(0) = (arr(1) / Math.Max(num(1), 1))
                 ElseIf index = 511 Then
                     arr(511) = arr(510) / num(510)
                 Else
-                    arr(index) = ((arr(index - 1) / num(index - 1) + arr(index + 1) / num(index + 1)) / 2)
+                    arr(index) = ((arr(index - 1) / num(index - 1) + arr(index + 1) / Math.Max(num(index + 1), 1)) / 2)
                 End If
 
             End If
