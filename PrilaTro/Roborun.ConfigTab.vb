@@ -446,7 +446,10 @@ Partial Public Class Roborun
         If commands.Count > 0 Then
             Dim result As DialogResult = PerformOperation("Saving configuration to controller...", _
                 workerSaveToController, commands)
-            If result <> Windows.Forms.DialogResult.OK Then Return
+            If result <> Windows.Forms.DialogResult.OK Then
+                ReportProgressError("Unable to save configuration to controller.")
+                Return
+            End If
 
         End If
     End Sub
@@ -511,9 +514,10 @@ Partial Public Class Roborun
             profile.PowerBoardTree = TreeHelper.GetDataTree(treePowerBoard)
 
             Dim ser As New System.Xml.Serialization.XmlSerializer(profile.GetType)
-            Dim writer As New StreamWriter(dlgSaveProfile.FileName)
-            ser.Serialize(writer, profile)
-            writer.Close()
+            Using writer As New StreamWriter(dlgSaveProfile.FileName)
+                ser.Serialize(writer, profile)
+                writer.Close()
+            End Using
         Catch ex As Exception
             MsgBox("Unable to save profile." & ControlChars.CrLf & ex.Message)
         End Try
@@ -576,9 +580,10 @@ Partial Public Class Roborun
         Try
             Dim profile As New TreeHelpers.DeviceProfile
             Dim ser As New System.Xml.Serialization.XmlSerializer(profile.GetType)
-            Dim reader As New FileStream(dlgLoadProfile.FileName, FileMode.Open, FileAccess.Read, FileShare.Read)
-            profile = CType(ser.Deserialize(reader), TreeHelpers.DeviceProfile)
-            reader.Close()
+            Using reader As New FileStream(dlgLoadProfile.FileName, FileMode.Open, FileAccess.Read, FileShare.Read)
+                profile = CType(ser.Deserialize(reader), TreeHelpers.DeviceProfile)
+                reader.Close()
+            End Using
 
             ' A profile without a readable version counts as 1.8, so it gets its gains converted
             ' when loaded for version 2 or later.
