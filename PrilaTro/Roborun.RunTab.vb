@@ -366,6 +366,12 @@ Partial Public Class Roborun
 			Return
 		End If
 
+		If device.CurrentPort Is Nothing Then
+			'Not Connected
+			MsgBox("Device not connected.")
+			Return
+		End If
+
 		Dim f = New frmUpdateLogic()
 		f.RoborunForm = Me
 		f.Text = "Update Controller Logic"
