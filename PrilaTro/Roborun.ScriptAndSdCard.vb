@@ -411,17 +411,17 @@ Partial Public Class Roborun
 
         ' Fields 0 to 5 are seconds, minutes, 24-hour hours, day, month and four-digit year, sent
         ' one command each with a 10 ms pause between them.
-        Me.SendCommand("%STIME 0 " & DateTime.Now.ToString("ss"))
+        Me.SendCommand("%STIME 0 " & time.ToString("ss"))
         Threading.Thread.Sleep(10)
-        Me.SendCommand("%STIME 1 " & DateTime.Now.ToString("mm"))
+        Me.SendCommand("%STIME 1 " & time.ToString("mm"))
         Threading.Thread.Sleep(10)
-        Me.SendCommand("%STIME 2 " & DateTime.Now.ToString("HH"))
+        Me.SendCommand("%STIME 2 " & time.ToString("HH"))
         Threading.Thread.Sleep(10)
-        Me.SendCommand("%STIME 3 " & DateTime.Now.ToString("dd"))
+        Me.SendCommand("%STIME 3 " & time.ToString("dd"))
         Threading.Thread.Sleep(10)
-        Me.SendCommand("%STIME 4 " & DateTime.Now.ToString("MM"))
+        Me.SendCommand("%STIME 4 " & time.ToString("MM"))
         Threading.Thread.Sleep(10)
-        Me.SendCommand("%STIME 5 " & DateTime.Now.ToString("yyyy"))
+        Me.SendCommand("%STIME 5 " & time.ToString("yyyy"))
         txtTime.Focus()
 
     End Sub
