@@ -105,7 +105,7 @@ Partial Public Class Roborun
         ' version".
         If charCount > 0 AndAlso Not version.Substring(0, charCount) = "." Then
             ' Trailing and leading dots are dropped, so "1.8." parses as 1.8.
-            versionValue = Decimal.Parse(version.Substring(0, charCount).Trim("."c), culture)
+            Decimal.TryParse(version.Substring(0, charCount).Trim("."c), Globalization.NumberStyles.Number, culture, versionValue)
         End If
         Return Tuple.Create(Of Decimal, String, String)(versionValue, version.Substring(charCount), version)
     End Function
