@@ -35,7 +35,7 @@ Public Class TcpConnectionDialog
             Alert("Please enter the port.", txtPort)
             Return
         End If
-        If Not Integer.TryParse(txtPort.Text.Trim(), num) OrElse Not (num > 0) Then
+        If Not Integer.TryParse(txtPort.Text.Trim(), num) OrElse Not (num > 0 AndAlso num <= 65535) Then
             Alert("Please enter valid port.", txtPort)
             Return
         End If
