@@ -472,6 +472,11 @@ Public Class frmUpdateFirmware
         End Try
 
         If (worker.CancellationPending) Then
+            Try
+                com.Close()
+            Catch
+
+            End Try
             Return FunctionState.Canceled
         End If
 
@@ -865,9 +870,9 @@ Public Class frmUpdateFirmware
             ReportLog(-1, vbCrLf)
             Dim version As Integer = wsc32.SioInfo(wsc32.WSC_GET_VERSION)
             Dim vL As String = Hex(15 And version)
-            version = CInt(version / 16)
+            version = version \ 16
             Dim vM As String = Hex(15 And version)
-            version = CInt(version / 16)
+            version = version \ 16
             Dim vH As String = Hex(15 And version)
 
             If wsc32.SioInfo(51) <> 0 Then
@@ -885,9 +890,9 @@ Public Class frmUpdateFirmware
 
             version = xym32.xyGetParameter(port, xym32.XY_GET_VERSION)
             vL = Hex(15 And version)
-            version = CInt(version / 16)
+            version = version \ 16
             vM = Hex(15 And version)
-            version = CInt(version / 16)
+            version = version \ 16
             vH = Hex(15 And version)
             ReportLog(-1, "XYM Version " & vH & "." & vM & "." & vL & "." & vbCrLf)
 
