@@ -138,13 +138,13 @@ Module wsc32
     ''' be kept consistent by the caller.
     ''' </summary>
     Declare Function SioGetReg Lib "WSC32.DLL" (ByRef Buffer As String, ByVal StringSize As Integer) As Integer
-    Declare Function SioGets Lib "WSC32.DLL" (ByVal Port As Integer, ByRef Buffer As String, ByVal StringSize As Integer) As Integer
+    Declare Function SioGets Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Buffer As String, ByVal StringSize As Integer) As Integer
     Declare Function SioInfo Lib "WSC32.DLL" (ByVal Cmd As Integer) As Integer
     Declare Function SioKeyCode Lib "WSC32.DLL" (ByVal KeyCode As Integer) As Integer
     Declare Function SioMessage Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Handle As Integer, ByVal MsgCode As Integer, ByVal Mask As Integer) As Integer
     Declare Function SioParms Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Code1 As Integer, ByVal Code2 As Integer, ByVal Code3 As Integer) As Integer
     Declare Function SioPutc Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Character As Integer) As Integer
-    Declare Function SioPuts Lib "WSC32.DLL" (ByVal Port As Integer, ByRef Buffer As String, ByVal Size As Integer) As Integer
+    Declare Function SioPuts Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Buffer As String, ByVal Size As Integer) As Integer
     Declare Function SioRead Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Reg As Integer) As Integer
     Declare Function SioReset Lib "WSC32.DLL" (ByVal Port As Integer, ByVal RxQueSize As Integer, ByVal TxQueSize As Integer) As Integer
     Declare Function SioRI Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
@@ -160,7 +160,7 @@ Module wsc32
     Declare Function SioTxClear Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
     Declare Function SioTxQue Lib "WSC32.DLL" (ByVal Port As Integer) As Integer
     Declare Function SioUnGetc Lib "WSC32.DLL" (ByVal Port As Integer, ByVal Character As Integer) As Integer
-    Declare Function SioWinError Lib "WSC32.DLL" (ByRef Buffer As String, ByVal Size As Integer) As Integer
+    Declare Function SioWinError Lib "WSC32.DLL" (ByVal Buffer As String, ByVal Size As Integer) As Integer
     Declare Function SioByteToShort Lib "WSC32.DLL" (ByRef Buffer As String) As Integer
     Declare Function SioShortToByte Lib "WSC32.DLL" (ByRef Buffer As String) As Integer
 End Module
