@@ -379,6 +379,10 @@ Public Class FirmwareUpdateTest
             Return FunctionState.Failed
         End Try
         If worker.CancellationPending Then
+            Try
+                port.Close()
+            Catch
+            End Try
             Return FunctionState.Canceled
         End If
 
@@ -680,9 +684,9 @@ Public Class FirmwareUpdateTest
             ' Each step takes the low four bits as one hex digit, so 0x123 is logged as version
             ' 1.2.3.
             hex0 = Hex((15 And j))
-            j = (j / 16)
+            j = j \ 16
             hex1 = Hex((15 And j))
-            j = (j / 16)
+            j = j \ 16
             hex2 = Hex((15 And j))
             If (SioInfo(51) <> 0) Then ' xsdkinfo_win32
                 ReportLog(-1, "Win32 WSC Version " + hex2 + "." + hex1 + "." + hex0 + "." + vbCrLf)
@@ -699,9 +703,9 @@ Public Class FirmwareUpdateTest
             i = xySetString(portnum, XY_SET_FILES_DIR, dir)
             j = xyGetParameter(portnum, XY_GET_VERSION) 'xyinfo_winversion)          '# Read Version
             hex0 = Hex((15 And j))
-            j = (j / 16)
+            j = j \ 16
             hex1 = Hex((15 And j))
-            j = (j / 16)
+            j = j \ 16
             hex2 = Hex((15 And j))
             ReportLog(-1, "XYM Version " + hex2 + "." + hex1 + "." + hex0 + "." + vbCrLf)
             ReportLog(-1, "Starting YMODEM Send..." + vbCrLf)
