@@ -236,7 +236,6 @@ namespace RenriRel.DeviceEmulator
                     if (command.EndsWith("\r"))
                     {
                         command = "";
-                        endingLen = commands.Length - 1;
                     }
                     else
                         command = commands[commands.Length - 1];
