@@ -446,10 +446,7 @@ Partial Public Class Roborun
         If commands.Count > 0 Then
             Dim result As DialogResult = PerformOperation("Saving configuration to controller...", _
                 workerSaveToController, commands)
-            If result <> Windows.Forms.DialogResult.OK Then
-                ReportProgressError("Unable to save configuration to controller.")
-                Return
-            End If
+            If result <> Windows.Forms.DialogResult.OK Then ReportProgressError("Unable to save configuration to controller.")
 
         End If
     End Sub
@@ -516,7 +513,6 @@ Partial Public Class Roborun
             Dim ser As New System.Xml.Serialization.XmlSerializer(profile.GetType)
             Using writer As New StreamWriter(dlgSaveProfile.FileName)
                 ser.Serialize(writer, profile)
-                writer.Close()
             End Using
         Catch ex As Exception
             MsgBox("Unable to save profile." & ControlChars.CrLf & ex.Message)
@@ -582,7 +578,6 @@ Partial Public Class Roborun
             Dim ser As New System.Xml.Serialization.XmlSerializer(profile.GetType)
             Using reader As New FileStream(dlgLoadProfile.FileName, FileMode.Open, FileAccess.Read, FileShare.Read)
                 profile = CType(ser.Deserialize(reader), TreeHelpers.DeviceProfile)
-                reader.Close()
             End Using
 
             ' A profile without a readable version counts as 1.8, so it gets its gains converted
